@@ -1,0 +1,114 @@
+Module Module1
+	Public OpenDataDir As String
+	Public OpenDataDirName As String
+	Public RunAblumMsg As String
+	Public RunMailFolder As String
+	Public TimeSub As Double
+	Public RunDataDir As String
+	Public RunDataDirJpg As String
+	Public RunDataDirXML As String
+	Public RunDataDirXMLJpg As String
+	Public RunDataDirCustJpg As String
+	Public RunDataDirProductJpg As String
+	Public RunDataDirTemp As String
+	Public OpenTextDir As String
+	Public OpenTextDir1 As String
+	Public RunDataInventory As String 'Inventory Record path
+	Public RunDataInventoryJPG As String 'Inventory Picture path
+
+
+	Public ClipBoardStr As String
+	Public ClipBoardStr1 As String
+	Public EClo As Short
+	Public EClo1 As Short
+	Public EClo2 As Short
+	Public EClo3 As Short
+	Public EClo4 As Short
+	Public EClo5 As Short
+	Public EClo6 As Short
+	Public ThisYear As String
+	Public Smes1 As String
+	Public CountFirstDataName As String
+	Public CustomerDataName As String
+	Public ProductDataName As String
+	Public PhraseDataName As String
+	Public NotesDataName As String
+	Public Sbox1 As String
+	Public LisenNo1 As Short
+	Public RegistDate As Date
+	Public NoReg As Short
+	Public RegistOk As Short = 0
+	Public OverSeqno As String = ""
+	Public NoRegDate As Date = Now.Date
+	Public LCan1 As Short
+	Public Combox1Sel As Short
+	Public PaperSet As String
+	Public CountTitleName As String
+
+	Public Bmp1 As Bitmap
+	Public Bmp2 As Bitmap
+	Public Bmp3 As Bitmap
+
+	Public Const EM_SETINPUTMODE = &HDE
+	Public Const EIM_SPELL = &H0
+	Public Const EIM_AMBIG = &H1
+	Public Const EIM_NUMBERS = &H2
+
+	Public ColS1 As String
+	Public RowS1 As String
+	Public EColor1 As Short
+
+	''' <summary>
+	''' Slots 0 to 100 hold "~"-terminated records. The drawing classes read slots 12 to 14 as
+	''' totals.
+	''' </summary>
+	Public DisPlayNo(100) As String
+
+	Public StartSeqNo As Short = 0 'the first position to show
+	Public OverSeqGameNo As Short = 24
+	Public QuantityNO As Short = 25 '50 / 2 = 25
+	Public WideNO As Short = 35
+	''' <summary>
+	''' setLocation uses this as the row height, so row 3 is at y 99.
+	''' </summary>
+	Public SubWideNO As Short = 33
+	Public LineNo As Short = 5
+
+	''' <summary>
+	''' Adds one to a digit string with carry, from the right, keeping its length: "0129" gives
+	''' "0130" and "999" wraps to "000". A character other than "9" simply moves to the next code,
+	''' so "A" gives "B". Empty input returns "".
+	''' </summary>
+	Public Function FillerSeqNoAdd(ByVal SeqNoS As String) As String
+		Dim QH0, QH1, QH2 As Object
+		QH1 = 1
+		Dim i As Integer
+		FillerSeqNoAdd = ""
+		For i = 0 To Len(SeqNoS) - 1
+			QH0 = Len(SeqNoS) - 1 - i
+			QH2 = Asc(SeqNoS.Substring(QH0, 1)) + QH1
+
+			If QH2 = 58 Then
+				QH2 = 48
+				QH1 = 1
+			Else
+				QH1 = 0
+			End If
+			FillerSeqNoAdd = Chr(QH2) & FillerSeqNoAdd
+		Next
+	End Function
+
+	Public Sub ShowWaitCursor() '等待光标
+		Cursor.Current = Cursors.WaitCursor
+		Cursor.Show()
+	End Sub 'ShowWaitCursor 
+
+	''' <summary>
+	''' Restores the default cursor and also hides it.
+	''' </summary>
+	Public Sub ShowWaitCursor1() '默认光标
+		Cursor.Current = Cursors.Default
+		Cursor.Hide()
+	End Sub 'ShowWaitCursor1 
+
+End Module
