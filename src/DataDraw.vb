@@ -45,7 +45,7 @@ Public Class DataDraw
         Dim g As Graphics = Graphics.FromImage(Bmp2) '大图片
         '-----------------------------------------------------
         Dim bmppick As New Bitmap(16, 16) '图片声明
-        bmppick = New Bitmap(RunDataDir & "\Selectedbmp.bmp")
+        bmppick = New Bitmap(IO.Path.Combine(RunDataDir, "Selectedbmp.bmp"))
         Dim picpick As New Bitmap(16, 16)
         '---------------------------------- 
         Dim bmpColor As New Bitmap(240, 32) '新
@@ -157,7 +157,7 @@ Public Class DataDraw
 
                     brb = New SolidBrush(Color.DarkRed)
                     g.DrawString(StrD(7), f, brb, 224, RowMax * Row + 13) '文字 
-                    picpick = New Bitmap(RunDataDir & "\contracts.bmp")
+                    picpick = New Bitmap(IO.Path.Combine(RunDataDir, "contracts.bmp"))
                     g.DrawImage(picpick, 96, RowMax * Row + 10) '图片
 
                     brb = New SolidBrush(Color.Orange)
@@ -269,7 +269,7 @@ Public Class DataDraw
 
                     brb = New SolidBrush(Color.DarkRed)
                     g.DrawString(StrD(7), f, brb, 224, RowMax * Row + 13) '文字 
-                    picpick = New Bitmap(RunDataDir & "\contracts.bmp")
+                    picpick = New Bitmap(IO.Path.Combine(RunDataDir, "contracts.bmp"))
                     g.DrawImage(picpick, 96, RowMax * Row + 10) '图片
                     brb = New SolidBrush(Color.DarkOrange)
                     g.DrawString(StrD(4), f, brb, 0, RowMax * Row + 13) '文字
@@ -362,7 +362,7 @@ Public Class DataDraw
                     Next 
                     g.DrawString(NR, f, brb, 0, RowMax * Row + 0) '文字 
                     brb = New SolidBrush(Color.DarkRed)
-                    picpick = New Bitmap(RunDataDir & "\productbmp.bmp")
+                    picpick = New Bitmap(IO.Path.Combine(RunDataDir, "productbmp.bmp"))
                     g.DrawImage(picpick, 50, RowMax * Row + 12) '图片
                     g.DrawString(StrD(2), f, brb, 0, RowMax * Row + 13) '文字
 
@@ -429,7 +429,7 @@ Public Class DataDraw
                         g.DrawImage(bmppick, 10, RowMax * Row + 3) '图片
                         g.DrawImage(bmppick, 234, RowMax * Row + 3) '图片
                     End If
-                    picpick = New Bitmap(RunDataDir & "\phrasebmp.bmp")
+                    picpick = New Bitmap(IO.Path.Combine(RunDataDir, "phrasebmp.bmp"))
                     g.DrawImage(picpick, 198, RowMax * Row + 12) '图片
 
                     brb = New SolidBrush(Color.DarkBlue)
@@ -595,10 +595,10 @@ Public Class DataDraw
                     ' 195. Any other value draws nothing.
                     Select Case StrD(4)
                         Case "0" '提早完成
-                            picpick = New Bitmap(RunDataDir & "\completed.bmp")
+                            picpick = New Bitmap(IO.Path.Combine(RunDataDir, "completed.bmp"))
                             g.DrawImage(picpick, 224 - 29, RowMax * Row + 3) '图片
                         Case "1" '0%
-                            picpick = New Bitmap(RunDataDir & "\nostart.bmp")
+                            picpick = New Bitmap(IO.Path.Combine(RunDataDir, "nostart.bmp"))
                             g.DrawImage(picpick, 224 - 29, RowMax * Row + 3) '图片 
                         Case "2" '25%
                             brb = New SolidBrush(Color.LightGray)
@@ -632,16 +632,16 @@ Public Class DataDraw
                             brb = New SolidBrush(Color.DarkRed)
                             g.DrawString("90%", f9, brb, 224 - 27, RowMax * Row + 2 + 5) '文字 
                         Case "6" '已保存
-                            picpick = New Bitmap(RunDataDir & "\waiting.bmp")
+                            picpick = New Bitmap(IO.Path.Combine(RunDataDir, "waiting.bmp"))
                             g.DrawImage(picpick, 224 - 29, RowMax * Row + 3) '图片 
                         Case "7" 'planning
-                            picpick = New Bitmap(RunDataDir & "\planning.bmp")
+                            picpick = New Bitmap(IO.Path.Combine(RunDataDir, "planning.bmp"))
                             g.DrawImage(picpick, 224 - 29, RowMax * Row + 3) '图片 
                         Case "8" 'consulting
-                            picpick = New Bitmap(RunDataDir & "\consulting.bmp")
+                            picpick = New Bitmap(IO.Path.Combine(RunDataDir, "consulting.bmp"))
                             g.DrawImage(picpick, 224 - 29, RowMax * Row + 3) '图片
                         Case "9" 'delay
-                            picpick = New Bitmap(RunDataDir & "\delay.bmp")
+                            picpick = New Bitmap(IO.Path.Combine(RunDataDir, "delay.bmp"))
                             g.DrawImage(picpick, 224 - 29, RowMax * Row + 3) '图片 
                     End Select
                     brb = New SolidBrush(Color.DarkBlue)
@@ -781,7 +781,7 @@ Public Class DataDraw
                         brb = New SolidBrush(Color.Pink)
                         g.FillEllipse(brb, 0, RowMax * Row + 0, CInt(szs.Width), 11) '图片
                     End If
-                    picpick = New Bitmap(RunDataDir & "\smsbmp.bmp")
+                    picpick = New Bitmap(IO.Path.Combine(RunDataDir, "smsbmp.bmp"))
                     g.DrawImage(picpick, 224 - 29, RowMax * Row + 3) '图片
 
                     brb = New SolidBrush(Color.DarkBlue)
@@ -933,7 +933,7 @@ Public Class DataDraw
                             NR = NR & StrD(1).Substring(n, 1)
                         End If
                     Next
-                    picpick = New Bitmap(RunDataDir & "\productbmp.bmp")
+                    picpick = New Bitmap(IO.Path.Combine(RunDataDir, "productbmp.bmp"))
                     g.DrawImage(picpick, 50, RowMax * Row + 10) '图片
                     g.DrawString(NR, f, brb, 0, RowMax * Row + 0) '文字 
                     brb = New SolidBrush(Color.DarkRed)
@@ -960,9 +960,9 @@ Public Class DataDraw
         ' Only EClo5 = 7 gets the notes menu. Layout 17 shares the row drawing but gets the
         ' customer menu.
         If EClo5 = 7 Then
-            bmpColor = New Bitmap(RunDataDir & "\pdanotesmenu.bmp") '新
+            bmpColor = New Bitmap(IO.Path.Combine(RunDataDir, "pdanotesmenu.bmp")) '新
         Else
-            bmpColor = New Bitmap(RunDataDir & "\pdacustmenu.bmp") '新
+            bmpColor = New Bitmap(IO.Path.Combine(RunDataDir, "pdacustmenu.bmp")) '新
         End If
         g.DrawImage(bmpColor, 0, RowMax * Row + 1) '图片
 

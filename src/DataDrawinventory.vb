@@ -32,7 +32,7 @@ Public Class DataDrawinventory
 
 			Dim g As Graphics = Graphics.FromImage(Bmp2)
 			Dim bmp0 = New Bitmap(16, 16)
-			bmp0 = New Bitmap(RunDataDir & "\Selectedbmp.bmp")
+			bmp0 = New Bitmap(IO.Path.Combine(RunDataDir, "Selectedbmp.bmp"))
 			Dim btemp = New Bitmap(16, 16)
 			Dim bchanmodel = New Bitmap(240, 32)
 			Dim f1 = New Font("Impact", 12, FontStyle.Regular)
@@ -167,7 +167,7 @@ Public Class DataDrawinventory
 			g.DrawString(DisPlayNo(14), f, backbrush, 438 - ScountX.Width, j * i + 13)
 
 			g.DrawLine(uprec, 0, j * i, WideNO, j * i)
-			bchanmodel = New Bitmap(RunDataDir & "\pdacustmenu.bmp")
+			bchanmodel = New Bitmap(IO.Path.Combine(RunDataDir, "pdacustmenu.bmp"))
 			g.DrawImage(bchanmodel, 0, j * i + 1)
 
 			number = thisnumber

@@ -25,7 +25,7 @@ Public Class DataDrawinventory1
 
 		Dim g As Graphics = Graphics.FromImage(Bmp2)
 		Dim bmp0 = New Bitmap(16, 16)
-		bmp0 = New Bitmap(RunDataDir & "\Selectedbmp.bmp")
+		bmp0 = New Bitmap(IO.Path.Combine(RunDataDir, "Selectedbmp.bmp"))
 		Dim f1 = New Font("Impact", 12, FontStyle.Regular)
 		Dim f2 = New Font("Impact", 9, FontStyle.Regular)
 		f = New Font("Impact", 9, FontStyle.Regular)

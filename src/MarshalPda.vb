@@ -52,7 +52,7 @@ Public NotInheritable Class MarshalPda
     ''' the last Win32 error. Clearing hlocal changes only this ByVal copy.
     ''' </summary>
     Public Shared Sub FreeHLocal(ByVal hlocal As IntPtr)
-        If hlocal.ToInt32() = 0 Then
+        If hlocal = IntPtr.Zero Then
             Return
         End If
 
@@ -72,7 +72,7 @@ Public NotInheritable Class MarshalPda
     Public Shared Function ReAllocHLocal(ByVal pv As IntPtr, ByVal cb As Integer) As IntPtr
         Dim retVal As IntPtr = WinApi.LocalReAlloc(pv, cb, WinApi.LMEM_MOVEABLE)
 
-        If retVal.ToInt32() = 0 Then
+        If retVal = IntPtr.Zero Then
             Throw New OutOfMemoryException()
         End If
 
@@ -95,7 +95,7 @@ Public NotInheritable Class MarshalPda
         '+1 for extra 0 terminator 
         Dim hsz As IntPtr = AllocHLocal(uniblen)
 
-        If hsz.ToInt32() = 0 Then
+        If hsz = IntPtr.Zero Then
 
             Throw New OutOfMemoryException()
         End If
@@ -118,7 +118,7 @@ Public NotInheritable Class MarshalPda
 		'+1 for extra 0 terminator 
 		Dim hsz As IntPtr = AllocHLocal(uniblen)
 
-		If hsz.ToInt32() = 0 Then
+		If hsz = IntPtr.Zero Then
 			Throw New OutOfMemoryException()
 		End If
 		Return hsz

@@ -4,6 +4,7 @@ Imports System.Collections
 Imports System.ComponentModel
 Imports System.Windows.Forms
 Imports OpenNETCF.Windows.Forms
+Imports Clipboard = OpenNETCF.Windows.Forms.Clipboard
 
 ''' <summary>
 ''' Appointment entry form. It fills its fields from the saved settings file and from the shared

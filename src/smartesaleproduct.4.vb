@@ -47,7 +47,7 @@ Partial Public Class smartesaleproduct
     Public WithEvents SerialPort As OpenNETCF.IO.Serial.Port
     Friend WithEvents MainMenu1 As System.Windows.Forms.MainMenu
 
-    Private Sub smartesalein_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub smartesalein_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Call ShowWaitCursor()
         FillerSort = "0000000"
@@ -262,7 +262,7 @@ Partial Public Class smartesaleproduct
     End Sub
 
 #End Region
-    Private Sub MenuItem1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem1.Click
 
         OpenTextDir1 = RunDataDirXML & "\" & "memoryrelease.dtb"
 

@@ -35,7 +35,7 @@ Partial Public Class smartesaleproduct
     End Sub
 
 
-    Private Sub SerialPort_DataReceived()
+    Private Sub SerialPort_DataReceived() Handles SerialPort.DataReceived
         Dim indata(SerialPort.InBufferCount - 1) As Byte
         indata = SerialPort.Input()
         If indata.Length > 0 Then
