@@ -111,4 +111,36 @@ Module Module1
 		Cursor.Hide()
 	End Sub 'ShowWaitCursor1 
 
+	''' <summary>
+	''' The newest .jpg or .bmp image under RunDataDirJpg by last write time, or "" when there is none.
+	''' </summary>
+	Public Function NewestPhoto() As String
+		NewestPhoto = ""
+		Dim Newest As Date = Date.MinValue
+		For Each Pic As String In System.IO.Directory.GetFiles(RunDataDirJpg, "*.*", System.IO.SearchOption.AllDirectories)
+			Dim Ext As String = System.IO.Path.GetExtension(Pic).ToLower()
+			If (Ext = ".jpg" Or Ext = ".bmp") AndAlso System.IO.File.GetLastWriteTime(Pic) > Newest Then
+				Newest = System.IO.File.GetLastWriteTime(Pic)
+				NewestPhoto = Pic
+			End If
+		Next
+	End Function
+
+	''' <summary>
+	''' Stores an image as a record's photo, Folder\name.jpg with the name trimmed. False when there is no
+	''' image to store.
+	''' </summary>
+	Public Function StorePhoto(ByVal Source As String, ByVal Folder As String, ByVal RecName As String) As Boolean
+		If Source = "" OrElse Not System.IO.File.Exists(Source) Then Return False
+		System.IO.File.Copy(Source, Folder & "\" & Trim(RecName) & ".jpg", True)
+		Return True
+	End Function
+
+	''' <summary>
+	''' Reads an image into memory, so that its file is not held open.
+	''' </summary>
+	Public Function LoadPhoto(ByVal FileName As String) As Image
+		Return New Bitmap(New System.IO.MemoryStream(System.IO.File.ReadAllBytes(FileName)))
+	End Function
+
 End Module

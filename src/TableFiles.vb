@@ -1,0 +1,67 @@
+''' <summary>
+''' The export files and the history lists that the table, export, mail and search panels of both
+''' windows share.
+''' </summary>
+Module TableFiles
+
+    ''' <summary>
+    ''' Writes the rows of View, in the order shown, to Folder\FileName.txt (tab-separated), .csv
+    ''' and .xml as chosen; Header puts the column names first in the .txt and .csv files. Returns
+    ''' the files written.
+    ''' </summary>
+    Public Function WriteTable(ByVal View As DataView, ByVal Folder As String, ByVal FileName As String, ByVal Txt As Boolean, ByVal Csv As Boolean, ByVal Xml As Boolean, ByVal Header As Boolean) As List(Of String)
+        Dim Written As New List(Of String)
+        Dim Shown As DataTable = View.ToTable()
+        If Txt Then Written.Add(WriteDelimited(Shown, Folder & "\" & FileName & ".txt", vbTab, Header))
+        If Csv Then Written.Add(WriteDelimited(Shown, Folder & "\" & FileName & ".csv", ",", Header))
+        If Xml Then
+            Shown.TableName = FileName
+            Shown.WriteXml(Folder & "\" & FileName & ".xml")
+            Written.Add(Folder & "\" & FileName & ".xml")
+        End If
+        Return Written
+    End Function
+
+    Private Function WriteDelimited(ByVal Shown As DataTable, ByVal Target As String, ByVal Separator As String, ByVal Header As Boolean) As String
+        Dim sw As New System.IO.StreamWriter(Target, False, System.Text.Encoding.UTF8)
+        If Header Then
+            sw.WriteLine(String.Join(Separator, Shown.Columns.Cast(Of DataColumn)().Select(Function(Col) Col.ColumnName)))
+        End If
+        For Each Row As DataRow In Shown.Rows
+            sw.WriteLine(String.Join(Separator, Row.ItemArray.Select(Function(Cell) Trim(Cell.ToString()))))
+        Next
+        sw.Close()
+        Return Target
+    End Function
+
+    ''' <summary>
+    ''' The entries of a history file, newest first; none when the file is missing.
+    ''' </summary>
+    Public Function ReadHistory(ByVal HistoryFile As String) As List(Of String)
+        Dim Entries As New List(Of String)
+        If System.IO.File.Exists(HistoryFile) Then
+            Dim sr As New System.IO.StreamReader(HistoryFile, System.Text.Encoding.Default)
+            While sr.Peek <> -1
+                Entries.Add(sr.ReadLine())
+            End While
+            sr.Close()
+        End If
+        Return Entries
+    End Function
+
+    ''' <summary>
+    ''' Puts Entry at the front of a history file and drops its older copy, as Smartesalecalander
+    ''' keeps its histories.
+    ''' </summary>
+    Public Sub KeepHistory(ByVal HistoryFile As String, ByVal Entry As String)
+        Dim Entries As List(Of String) = ReadHistory(HistoryFile)
+        Entries.Remove(Entry)
+        Entries.Insert(0, Entry)
+        Dim sw As New System.IO.StreamWriter(HistoryFile, False, System.Text.Encoding.UTF8)
+        For Each Line As String In Entries
+            sw.WriteLine(Line)
+        Next
+        sw.Close()
+    End Sub
+
+End Module
