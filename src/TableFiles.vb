@@ -28,10 +28,18 @@ Module TableFiles
             sw.WriteLine(String.Join(Separator, Shown.Columns.Cast(Of DataColumn)().Select(Function(Col) Col.ColumnName)))
         End If
         For Each Row As DataRow In Shown.Rows
-            sw.WriteLine(String.Join(Separator, Row.ItemArray.Select(Function(Cell) Trim(Cell.ToString()))))
+            sw.WriteLine(String.Join(Separator, Row.ItemArray.Select(Function(Cell) Quoted(Trim(Cell.ToString()), Separator))))
         Next
         sw.Close()
         Return Target
+    End Function
+
+    ''' <summary>
+    ''' A value that holds the separator, such as 1,234.50 in a .csv file, goes in double quotes.
+    ''' </summary>
+    Private Function Quoted(ByVal Value As String, ByVal Separator As String) As String
+        If Value.Contains(Separator) Then Return Chr(34) & Value & Chr(34)
+        Return Value
     End Function
 
     ''' <summary>
