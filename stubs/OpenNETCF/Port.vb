@@ -12,6 +12,12 @@ Namespace OpenNETCF.IO.Serial
         Private ReadOnly m_buffer As New System.Collections.Generic.List(Of Byte)
         Private m_reader As Thread
         Private m_running As Boolean
+        ' A pseudo-terminal has no modem lines, so Mono's SerialPort cannot open it; it is read
+        ' through a non-blocking descriptor instead.
+        Private m_fd As Integer = -1
+        Private Declare Function open Lib "libc" (ByVal path As String, ByVal flags As Integer) As Integer
+        Private Declare Function read Lib "libc" (ByVal fd As Integer, ByVal buf As Byte(), ByVal count As IntPtr) As IntPtr
+        Private Declare Function close Lib "libc" (ByVal fd As Integer) As Integer
 
         ''' <summary>Raised from the reading thread when bytes have arrived.</summary>
         Public Event DataReceived As CommEvent
@@ -59,7 +65,12 @@ Namespace OpenNETCF.IO.Serial
 
         Public Function Open() As Boolean
             If m_running Then Return True
-            m_port.Open()
+            Try
+                m_port.Open()
+            Catch ex As System.IO.IOException
+                m_fd = open(m_port.PortName, &H900) ' O_RDONLY Or O_NOCTTY Or O_NONBLOCK
+                If m_fd < 0 Then Throw
+            End Try
             m_running = True
             m_reader = New Thread(AddressOf ReadLoop)
             m_reader.IsBackground = True
@@ -71,7 +82,8 @@ Namespace OpenNETCF.IO.Serial
             If Not m_running Then Return False
             m_running = False
             If m_reader IsNot Nothing AndAlso Thread.CurrentThread IsNot m_reader Then m_reader.Join()
-            m_port.Close()
+            If m_fd >= 0 Then close(m_fd) Else m_port.Close()
+            m_fd = -1
             Return True
         End Function
 
@@ -80,7 +92,12 @@ Namespace OpenNETCF.IO.Serial
             While m_running
                 Dim n As Integer
                 Try
-                    n = m_port.Read(chunk, 0, chunk.Length)
+                    If m_fd >= 0 Then
+                        n = Math.Max(read(m_fd, chunk, New IntPtr(chunk.Length)).ToInt32(), 0)
+                        If n = 0 Then Thread.Sleep(20)
+                    Else
+                        n = m_port.Read(chunk, 0, chunk.Length)
+                    End If
                 Catch ex As TimeoutException
                     Continue While
                 Catch ex As Exception
