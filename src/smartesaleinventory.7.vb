@@ -96,9 +96,11 @@ Partial Public Class smartesaleinventory
         Dim BackName As String = FileBase & "back2.dtt"
         If (Now.Day Mod 2) = 1 Then BackName = FileBase & "back1.dtt"
         Dim swBackup As New System.IO.StreamWriter(BackName, False, System.Text.Encoding.UTF8)
+        swBackup.NewLine = vbCrLf
         swBackup.WriteLine(Records)
         swBackup.Close()
         Dim sw As New System.IO.StreamWriter(FileBase & ".dtb", False, System.Text.Encoding.UTF8)
+        sw.NewLine = vbCrLf
         sw.WriteLine(Records)
         sw.Close()
         FillerSt3 = Records & vbCrLf

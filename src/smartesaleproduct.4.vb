@@ -549,6 +549,7 @@ Loop1:
                     System.IO.File.Delete(RunDataDirXML & "\" & ProductDataName & "back1.dtb")
                 End If
                 Dim swBackup As New System.IO.StreamWriter(RunDataDirXML & "\" & ProductDataName & "back1.dtb", False, System.Text.Encoding.UTF8)
+                swBackup.NewLine = vbCrLf
 
                 swBackup.WriteLine(FillerSt3)
                 swBackup.Close()
@@ -558,6 +559,7 @@ Loop1:
                     System.IO.File.Delete(RunDataDirXML & "\" & ProductDataName & "back2.dtb")
                 End If
                 Dim swBackup As New System.IO.StreamWriter(RunDataDirXML & "\" & ProductDataName & "back2.dtb", False, System.Text.Encoding.UTF8)
+                swBackup.NewLine = vbCrLf
 
                 swBackup.WriteLine(FillerSt3)
                 swBackup.Close()
@@ -570,6 +572,7 @@ Loop1:
             ' WriteLine adds a line break after the records, and Load subtracts those two
             ' characters.
             Dim sw As New System.IO.StreamWriter(RunDataDirXML & "\" & ProductDataName & ".dtb", False, System.Text.Encoding.UTF8)
+            sw.NewLine = vbCrLf
 
             sw.WriteLine(FillerSt3)
             sw.Close()

@@ -80,8 +80,9 @@ Namespace OpenNETCF.IO.Serial
 
         Public Function Close() As Boolean
             If Not m_running Then Return False
+            ' The reading thread is not waited for: it may be handing data to the window that is
+            ' closing the port. It ends at its next read.
             m_running = False
-            If m_reader IsNot Nothing AndAlso Thread.CurrentThread IsNot m_reader Then m_reader.Join()
             If m_fd >= 0 Then close(m_fd) Else m_port.Close()
             m_fd = -1
             Return True
