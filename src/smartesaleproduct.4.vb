@@ -427,10 +427,10 @@ Partial Public Class smartesaleproduct
             FillerSt3 = FillerSt3.Substring(0, DataLong)
 
             FSMidString = FillerSt3.Substring(DataLong - 100 + 2, 24)
-            ' Fast paths: a key after the last record is appended and a key before the first is
+            ' Fast paths: a key not before the last record is appended and a key before the first is
             ' prepended. Otherwise the key lies between the first and last keys and the search
             ' below runs.
-            If FSno > FSMidString Then
+            If FSno >= FSMidString Then
                 FillerSt3 = FillerSt3 & FSList
                 TMi1 = DataLong / 100
             Else
@@ -461,14 +461,14 @@ Serch:
                         GoTo Serch
                     End If
 
-                    ' Walk back past records whose key is not below FSno, then insert after the
-                    ' first smaller one. Example: keys B, D, F, FSno C and the search ending on D:
+                    ' Walk back past records whose key is above FSno, then insert after the first
+                    ' one not above it. Example: keys B, D, F, FSno C and the search ending on D:
                     ' step to B, which is smaller, so insert at index 1.
                     If FSno < FillerSt3.Substring(TMi1 * 100 + 2, 24) Then
 Sloop:
                         TMi1 = TMi1 - 1
                         FSBtmString = FillerSt3.Substring(TMi1 * 100 + 2, 24)
-                        If FSBtmString >= FSno Then
+                        If FSBtmString > FSno Then
                             GoTo Sloop
                         Else
                             TMi1 = TMi1 + 1
@@ -550,7 +550,7 @@ Loop1:
                 End If
                 Dim swBackup As New System.IO.StreamWriter(RunDataDirXML & "\" & ProductDataName & "back1.dtb", False, System.Text.Encoding.UTF8)
 
-                swBackup.WriteLine(FillerSt3)
+                swBackup.Write(FillerSt3 & vbCrLf)
                 swBackup.Close()
             Else
 
@@ -559,7 +559,7 @@ Loop1:
                 End If
                 Dim swBackup As New System.IO.StreamWriter(RunDataDirXML & "\" & ProductDataName & "back2.dtb", False, System.Text.Encoding.UTF8)
 
-                swBackup.WriteLine(FillerSt3)
+                swBackup.Write(FillerSt3 & vbCrLf)
                 swBackup.Close()
             End If
 
@@ -567,11 +567,11 @@ Loop1:
             If System.IO.File.Exists(RunDataDirXML & "\" & ProductDataName & ".dtb") Then
                 System.IO.File.Delete(RunDataDirXML & "\" & ProductDataName & ".dtb")
             End If
-            ' WriteLine adds a line break after the records, and Load subtracts those two
-            ' characters.
+            ' A vbCrLf (not the platform's WriteLine break) follows the records, and Load
+            ' subtracts those two characters.
             Dim sw As New System.IO.StreamWriter(RunDataDirXML & "\" & ProductDataName & ".dtb", False, System.Text.Encoding.UTF8)
 
-            sw.WriteLine(FillerSt3)
+            sw.Write(FillerSt3 & vbCrLf)
             sw.Close()
 
 

@@ -12,6 +12,13 @@ Namespace OpenNETCF.IO.Serial
         Private ReadOnly m_buffer As New System.Collections.Generic.List(Of Byte)
         Private m_reader As Thread
         Private m_running As Boolean
+        Private m_pty As Integer = -1
+
+        ' Mono's SerialPort cannot open a pseudo-terminal (setting DTR fails with ENOTTY), so a
+        ' /dev/pts name is read through libc instead, without blocking.
+        Private Declare Ansi Function LibcOpen Lib "libc" Alias "open" (ByVal path As String, ByVal flags As Integer) As Integer
+        Private Declare Function LibcRead Lib "libc" Alias "read" (ByVal fd As Integer, ByVal buffer As Byte(), ByVal count As IntPtr) As IntPtr
+        Private Declare Function LibcClose Lib "libc" Alias "close" (ByVal fd As Integer) As Integer
 
         ''' <summary>Raised from the reading thread when bytes have arrived.</summary>
         Public Event DataReceived As CommEvent
@@ -59,7 +66,12 @@ Namespace OpenNETCF.IO.Serial
 
         Public Function Open() As Boolean
             If m_running Then Return True
-            m_port.Open()
+            If m_port.PortName.StartsWith("/dev/pts/") Then
+                m_pty = LibcOpen(m_port.PortName, &H900) ' O_RDONLY | O_NOCTTY | O_NONBLOCK
+                If m_pty < 0 Then Throw New System.IO.IOException("Cannot open " & m_port.PortName)
+            Else
+                m_port.Open()
+            End If
             m_running = True
             m_reader = New Thread(AddressOf ReadLoop)
             m_reader.IsBackground = True
@@ -71,7 +83,8 @@ Namespace OpenNETCF.IO.Serial
             If Not m_running Then Return False
             m_running = False
             If m_reader IsNot Nothing AndAlso Thread.CurrentThread IsNot m_reader Then m_reader.Join()
-            m_port.Close()
+            If m_pty >= 0 Then LibcClose(m_pty) Else m_port.Close()
+            m_pty = -1
             Return True
         End Function
 
@@ -80,7 +93,12 @@ Namespace OpenNETCF.IO.Serial
             While m_running
                 Dim n As Integer
                 Try
-                    n = m_port.Read(chunk, 0, chunk.Length)
+                    If m_pty < 0 Then
+                        n = m_port.Read(chunk, 0, chunk.Length)
+                    Else
+                        n = CInt(LibcRead(m_pty, chunk, New IntPtr(chunk.Length)))
+                        If n <= 0 Then Thread.Sleep(20)
+                    End If
                 Catch ex As TimeoutException
                     Continue While
                 Catch ex As Exception
