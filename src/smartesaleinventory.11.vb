@@ -1,0 +1,216 @@
+Partial Public Class smartesaleinventory
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' The screen a photo panel was opened from: its panel, menu, title and shown toolbar buttons.
+    ''' </summary>
+    Class PhotoScreen
+        Public Panel As Panel
+        Public Menu As MainMenu
+        Public Title As String
+        Public Buttons As New List(Of ToolBarButton)
+    End Class
+    Dim Photop1Back As PhotoScreen
+    Dim Photop4Back As PhotoScreen
+
+    ''' <summary>
+    ''' Hides the screen From, shows Target at 0,0 with its menu and title, and returns what is needed
+    ''' to go back.
+    ''' </summary>
+    Function PhotoPanel(ByVal Target As Panel, ByVal TargetMenu As MainMenu, ByVal Title As String, ByVal From As Panel) As PhotoScreen
+        PhotoPanel = New PhotoScreen
+        PhotoPanel.Panel = From
+        PhotoPanel.Menu = Me.Menu
+        PhotoPanel.Title = Me.Text
+        For Each Tbutton As ToolBarButton In ToolBar1.Buttons
+            If Tbutton.Visible Then PhotoPanel.Buttons.Add(Tbutton)
+        Next
+        ToolBarF()
+        From.Visible = False
+        Dim PanelPoint101 As New Point
+        PanelPoint101.X = 0
+        PanelPoint101.Y = 0
+        Target.Location = PanelPoint101
+        Target.Visible = True
+        Me.Menu = TargetMenu
+        Me.Text = Title
+    End Function
+
+    Sub PhotoReturn(ByVal Target As Panel, ByVal Back As PhotoScreen)
+        Target.Visible = False
+        Back.Panel.Visible = True
+        Me.Menu = Back.Menu
+        Me.Text = Back.Title
+        For Each Tbutton As ToolBarButton In Back.Buttons
+            Tbutton.Visible = True
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The record a photo belongs to: the one being edited on Panel1 (TextBox3), else the one under
+    ''' the view's cursor.
+    ''' </summary>
+    Function PhotoRecordName(ByVal Edit As Boolean) As String
+        If Edit Then Return Trim(TextBox3.Text)
+        Return Trim(FillerSt3.Substring((Countd1 + UpButtom) * 100 + 2, 24))
+    End Function
+
+    ''' <summary>
+    ''' Stores the image Source as the record's photo and redraws the view so that its G mark shows;
+    ''' NoneText is said when there is no image. The title of the screen shown stays.
+    ''' </summary>
+    Sub PhotoSave(ByVal Source As String, ByVal RecName As String, ByVal NoneText As String)
+        If RecName = "" Then
+            MsgBox("名称是空白.", CType(0, Short), "提示")
+            Exit Sub
+        End If
+        If StorePhoto(Source, RunDataInventoryJPG, RecName) = False Then
+            MsgBox(NoneText, CType(0, Short), "提示")
+            Exit Sub
+        End If
+        PhotoRedraw()
+    End Sub
+
+    Sub PhotoRedraw()
+        Dim Title As String = Me.Text
+        InitDraw3()
+        DisIma(0)
+        Me.Text = Title
+    End Sub
+
+    ''' <summary>
+    ''' Shows the image FileName in Panelp1, or says in Label18 that there is none.
+    ''' </summary>
+    Sub PhotoShow(ByVal FileName As String, ByVal From As Panel)
+        If System.IO.File.Exists(FileName) Then
+            PictureBox2.Image = LoadPhoto(FileName)
+            PictureBox2.Visible = True
+            Label18.Text = ""
+        Else
+            PictureBox2.Image = Nothing
+            PictureBox2.Visible = False
+            Label18.Text = "没有相片图文件."
+        End If
+        Photop1Back = PhotoPanel(Panelp1, MainMenu5, "相片图文件", From)
+    End Sub
+
+    '显示相片图文件
+    Private Sub MenuItem52_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem52.Click
+        PhotoShow(RunDataInventoryJPG & "\" & PhotoRecordName(False) & ".jpg", Panelp2)
+    End Sub
+
+    '删除相片图文件
+    Private Sub MenuItem53_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem53.Click
+        Dim PhotoFile As String = RunDataInventoryJPG & "\" & PhotoRecordName(False) & ".jpg"
+        If System.IO.File.Exists(PhotoFile) = False Then
+            MsgBox("没有相片图文件.", CType(0, Short), "提示")
+            Exit Sub
+        End If
+        Dim ii As Integer
+        ii = MsgBox("确定删除相片图文件吗?", MsgBoxStyle.YesNo, "提示")
+        If ii = 7 Then
+            Exit Sub
+        End If
+        System.IO.File.Delete(PhotoFile)
+        PhotoRedraw()
+    End Sub
+
+    '关闭
+    Private Sub MenuItem67_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem67.Click
+        PictureBox2.Image = Nothing
+        PhotoReturn(Panelp1, Photop1Back)
+    End Sub
+
+    '存入相片图文件(本程序内定目录)
+    Private Sub MenuItem210_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem210.Click
+        PhotoSave(NewestPhoto(), PhotoRecordName(False), "本程序内定目录没有相片图文件.")
+    End Sub
+
+    '仅存相片图文件(本程序内定目录)
+    Private Sub MenuItem79_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem79.Click
+        PhotoSave(NewestPhoto(), PhotoRecordName(True), "本程序内定目录没有相片图文件.")
+    End Sub
+
+    ''' <summary>
+    ''' Opens the picture chooser from the screen From: the folders under RunDataDirJpg in TreeView2,
+    ''' the images of the selected one in ListView1 (selecting the root fills it through AfterSelect).
+    ''' </summary>
+    Sub PhotoChooser(ByVal From As Panel)
+        Label16.Text = ""
+        TreeView2.Nodes.Clear()
+        Dim Root As New TreeNode(RunDataDirJpg)
+        Root.Tag = RunDataDirJpg
+        PhotoFolders(Root)
+        TreeView2.Nodes.Add(Root)
+        Root.ExpandAll()
+        Photop4Back = PhotoPanel(Panelp4, MainMenu17, "自行选择图文件", From)
+        TreeView2.SelectedNode = Root
+        TreeView2.Focus()
+    End Sub
+
+    Sub PhotoFolders(ByVal Node As TreeNode)
+        For Each SubDir As String In System.IO.Directory.GetDirectories(Node.Tag)
+            Dim SubNode As New TreeNode(System.IO.Path.GetFileName(SubDir))
+            SubNode.Tag = SubDir
+            PhotoFolders(SubNode)
+            Node.Nodes.Add(SubNode)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Lists the .jpg and .bmp files of Folder in ListView1, each item holding its full path.
+    ''' </summary>
+    Sub PhotoFiles(ByVal Folder As String)
+        Label16.Text = ""
+        ListView1.Items.Clear()
+        ListView1.Columns.Clear()
+        ListView1.FullRowSelect = True
+        ListView1.Columns.Add(New ColHeader("文件", CType(300, Integer), HorizontalAlignment.Left, True))
+        Dim PicFiles() As String = System.IO.Directory.GetFiles(Folder)
+        Array.Sort(PicFiles)
+        For Each Pic As String In PicFiles
+            Dim Ext As String = System.IO.Path.GetExtension(Pic).ToLower()
+            If Ext = ".jpg" Or Ext = ".bmp" Then
+                Dim Itm As New ListViewItem(System.IO.Path.GetFileName(Pic))
+                Itm.Tag = Pic
+                ListView1.Items.Add(Itm)
+            End If
+        Next
+    End Sub
+
+    Private Sub TreeView2_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeView2.AfterSelect
+        PhotoFiles(e.Node.Tag)
+    End Sub
+
+    Private Sub ListView1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.SelectedIndexChanged
+        If ListView1.SelectedItems.Count > 0 Then
+            Label16.Text = ListView1.SelectedItems(0).Tag
+        End If
+    End Sub
+
+    '自行选择图文件存入
+    Private Sub MenuItem211_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem211.Click
+        PhotoChooser(Panelp2)
+    End Sub
+
+    '自行选择图文件存入
+    Private Sub MenuItem204_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem204.Click
+        PhotoChooser(Panel1)
+    End Sub
+
+    '预览此一图文件
+    Private Sub MenuItem207_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem207.Click
+        PhotoShow(Label16.Text, Panelp4)
+    End Sub
+
+    '存入此一图文件
+    Private Sub MenuItem208_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem208.Click
+        PhotoSave(Label16.Text, PhotoRecordName(Photop4Back.Panel Is Panel1), "请选择图文件.")
+    End Sub
+
+    '关闭
+    Private Sub MenuItem205_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem205.Click
+        PhotoReturn(Panelp4, Photop4Back)
+    End Sub
+
+End Class
