@@ -143,4 +143,54 @@ Module Module1
 		Return New Bitmap(New System.IO.MemoryStream(System.IO.File.ReadAllBytes(FileName)))
 	End Function
 
+	''' <summary>
+	''' The edit menus of the windows act on Box (Nothing does nothing) through OpenNETCF's clipboard,
+	''' as Smartesalecalander's Cuttext, Copytext, Pasttext and Salltext do.
+	''' </summary>
+	Public Sub Cuttext(ByVal Box As TextBox)
+		If Box IsNot Nothing Then
+			OpenNETCF.Windows.Forms.Clipboard.SetClipboardText(Box.SelectedText)
+			Box.SelectedText = ""
+		End If
+	End Sub
+
+	Public Sub Copytext(ByVal Box As TextBox)
+		If Box IsNot Nothing Then
+			OpenNETCF.Windows.Forms.Clipboard.SetClipboardText(Box.SelectedText)
+		End If
+	End Sub
+
+	Public Sub Pasttext(ByVal Box As TextBox)
+		If Box IsNot Nothing Then
+			Box.SelectedText = OpenNETCF.Windows.Forms.Clipboard.GetClipboardText()
+		End If
+	End Sub
+
+	Public Sub Salltext(ByVal Box As TextBox)
+		If Box IsNot Nothing Then
+			Box.SelectionStart = 0
+			Box.SelectionLength = Box.Text.Length
+		End If
+	End Sub
+
+	''' <summary>
+	''' Lists the .jpg and .bmp files of Folder in List, each item holding its full path.
+	''' </summary>
+	Public Sub ListPhotos(ByVal List As ListView, ByVal Folder As String)
+		List.Items.Clear()
+		List.Columns.Clear()
+		List.FullRowSelect = True
+		List.Columns.Add("文件", 300, HorizontalAlignment.Left)
+		Dim PicFiles() As String = System.IO.Directory.GetFiles(Folder)
+		Array.Sort(PicFiles)
+		For Each Pic As String In PicFiles
+			Dim Ext As String = System.IO.Path.GetExtension(Pic).ToLower()
+			If Ext = ".jpg" Or Ext = ".bmp" Then
+				Dim Itm As New ListViewItem(System.IO.Path.GetFileName(Pic))
+				Itm.Tag = Pic
+				List.Items.Add(Itm)
+			End If
+		Next
+	End Sub
+
 End Module

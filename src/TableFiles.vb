@@ -43,6 +43,17 @@ Module TableFiles
     End Function
 
     ''' <summary>
+    ''' Adds a node (Tag = its path) for every folder under Folder, with its own folders below it.
+    ''' </summary>
+    Public Sub AddFolders(ByVal Nodes As TreeNodeCollection, ByVal Folder As String)
+        For Each SubDir As String In System.IO.Directory.GetDirectories(Folder)
+            Dim Node As TreeNode = Nodes.Add(System.IO.Path.GetFileName(SubDir))
+            Node.Tag = SubDir
+            AddFolders(Node.Nodes, SubDir)
+        Next
+    End Sub
+
+    ''' <summary>
     ''' The entries of a history file, newest first; none when the file is missing.
     ''' </summary>
     Public Function ReadHistory(ByVal HistoryFile As String) As List(Of String)

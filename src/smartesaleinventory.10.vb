@@ -117,40 +117,14 @@ Partial Public Class smartesaleinventory
     Private Sub MenuItem14_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem14.Click
         If l_DataView22.Count > 0 Then
             LGrid1Up = DataGrid3.CurrentCell.RowNumber
-            CursorToRecord(L_DataSet5.Tables(0).Rows.IndexOf(l_DataView22(LGrid1Up).Row))
+            MoveViewCursor(L_DataSet5.Tables(0).Rows.IndexOf(l_DataView22(LGrid1Up).Row), Countd1)
         End If
-        BackToView()
+        ReturnToView()
     End Sub
 
     '关闭
     Private Sub MenuItem37_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem37.Click
-        BackToView()
-    End Sub
-
-    ''' <summary>
-    ''' Puts the view cursor on record Rec, keeping the page when Rec is on it.
-    ''' </summary>
-    Sub CursorToRecord(ByVal Rec As Integer)
-        If Rec < Countd1 Or Rec > Countd1 + 9 Then
-            Countd1 = Math.Min(Rec, Math.Max(ButtomRecord - 10, 0))
-        End If
-        UpButtom = Rec - Countd1
-    End Sub
-
-    ''' <summary>
-    ''' Leaves the table or search panel for the view, redrawn, with its toolbar and menu.
-    ''' </summary>
-    Sub BackToView()
-        Panel7.Visible = False
-        Panel6.Visible = False
-        Dim I As Integer
-        For I = 0 To 9
-            ToolBar1.Buttons(I).Visible = True
-        Next
-        Me.Menu = MainMenu3
-        InitDraw3()
-        DisIma(0)
-        Label22.Focus()
+        ReturnToView()
     End Sub
 
     '合计排序
@@ -184,17 +158,6 @@ Partial Public Class smartesaleinventory
         Panel5.Visible = True
         Me.Menu = MnuBar8
         TextBox18.Focus()
-    End Sub
-
-    ''' <summary>
-    ''' Adds a node (Tag = path) for every folder under Folder, with its own folders below it.
-    ''' </summary>
-    Sub AddFolders(ByVal Nodes As TreeNodeCollection, ByVal Folder As String)
-        For Each SubDir As String In System.IO.Directory.GetDirectories(Folder)
-            Dim Node As TreeNode = Nodes.Add(System.IO.Path.GetFileName(SubDir))
-            Node.Tag = SubDir
-            AddFolders(Node.Nodes, SubDir)
-        Next
     End Sub
 
     ''' <summary>
@@ -302,8 +265,8 @@ Partial Public Class smartesaleinventory
         Dim Rec As Integer
         For Rec = Countd1 + UpButtom + 1 To ButtomRecord - 1
             If FillerSt3.Substring(Rec * 100, 100).IndexOf(TextBox17.Text) >= 0 Then
-                CursorToRecord(Rec)
-                BackToView()
+                MoveViewCursor(Rec, Countd1)
+                ReturnToView()
                 Exit Sub
             End If
         Next
@@ -312,7 +275,7 @@ Partial Public Class smartesaleinventory
 
     '关闭
     Private Sub MenuItem119_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem119.Click
-        BackToView()
+        ReturnToView()
     End Sub
 
     ''' <summary>

@@ -130,10 +130,13 @@ Partial Public Class smartesaleinventory
     End Sub
 
     ''' <summary>
-    ''' Leaves the edit panel for the view (Panelp2, MainMenu3), redrawn at Countd1/UpButtom.
+    ''' Leaves the edit, table or search panel for the view (Panelp2, MainMenu3), redrawn at
+    ''' Countd1/UpButtom.
     ''' </summary>
     Sub ReturnToView()
         Panel1.Visible = False
+        Panel7.Visible = False
+        Panel6.Visible = False
         Dim PanelPoint101 As New Point
         PanelPoint101.X = 0
         PanelPoint101.Y = 0
@@ -289,22 +292,22 @@ Partial Public Class smartesaleinventory
 
     '剪切
     Private Sub MenuItem18_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem18.Click, MenuItem24.Click
-        Cuttext()
+        Cuttext(EditBox())
     End Sub
 
     '复制
     Private Sub MenuItem19_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem19.Click, MenuItem26.Click, MenuItem193.Click
-        Copytext()
+        Copytext(EditBox())
     End Sub
 
     '粘贴
     Private Sub MenuItem20_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem20.Click, MenuItem28.Click, MenuItem194.Click
-        Pasttext()
+        Pasttext(EditBox())
     End Sub
 
     '全部选定
     Private Sub MenuItem21_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem21.Click, MenuItem29.Click
-        Salltext()
+        Salltext(EditBox())
     End Sub
 
     ''' <summary>
@@ -340,45 +343,6 @@ Partial Public Class smartesaleinventory
                 Return TextBox18
         End Select
         Return Nothing
-    End Function
-
-    ''' <summary>
-    ''' Cuts the selection of the box in EClo4. Other values do nothing.
-    ''' </summary>
-    Public Function Cuttext()
-        Dim Box As TextBox = EditBox()
-        If Box IsNot Nothing Then
-            OpenNETCF.Windows.Forms.Clipboard.SetClipboardText(Box.SelectedText)
-            Box.SelectedText = ""
-        End If
-    End Function
-
-    Public Function Copytext()
-        Dim Box As TextBox = EditBox()
-        If Box IsNot Nothing Then
-            OpenNETCF.Windows.Forms.Clipboard.SetClipboardText(Box.SelectedText)
-        End If
-    End Function
-
-    ''' <summary>
-    ''' Replaces the selection of the box in EClo4 with the clipboard text.
-    ''' </summary>
-    Public Function Pasttext()
-        Dim Box As TextBox = EditBox()
-        If Box IsNot Nothing Then
-            Box.SelectedText = OpenNETCF.Windows.Forms.Clipboard.GetClipboardText()
-        End If
-    End Function
-
-    ''' <summary>
-    ''' Selects all text in the box in EClo4.
-    ''' </summary>
-    Public Function Salltext()
-        Dim Box As TextBox = EditBox()
-        If Box IsNot Nothing Then
-            Box.SelectionStart = 0
-            Box.SelectionLength = Box.Text.Length
-        End If
     End Function
 
 End Class

@@ -141,7 +141,7 @@ Partial Public Class smartesaleproduct
         TreeView2.Nodes.Clear()
         Dim Root As New TreeNode(RunDataDirJpg)
         Root.Tag = RunDataDirJpg
-        PhotoFolders(Root)
+        AddFolders(Root.Nodes, RunDataDirJpg)
         TreeView2.Nodes.Add(Root)
         Root.ExpandAll()
         Photop4Back = PhotoPanel(Panelp4, MainMenu17, "自行选择图文件", From)
@@ -149,38 +149,9 @@ Partial Public Class smartesaleproduct
         TreeView2.Focus()
     End Sub
 
-    Sub PhotoFolders(ByVal Node As TreeNode)
-        For Each SubDir As String In System.IO.Directory.GetDirectories(Node.Tag)
-            Dim SubNode As New TreeNode(System.IO.Path.GetFileName(SubDir))
-            SubNode.Tag = SubDir
-            PhotoFolders(SubNode)
-            Node.Nodes.Add(SubNode)
-        Next
-    End Sub
-
-    ''' <summary>
-    ''' Lists the .jpg and .bmp files of Folder in ListView1, each item holding its full path.
-    ''' </summary>
-    Sub PhotoFiles(ByVal Folder As String)
-        Label16.Text = ""
-        ListView1.Items.Clear()
-        ListView1.Columns.Clear()
-        ListView1.FullRowSelect = True
-        ListView1.Columns.Add(New ColHeader("文件", CType(300, Integer), HorizontalAlignment.Left, True))
-        Dim PicFiles() As String = System.IO.Directory.GetFiles(Folder)
-        Array.Sort(PicFiles)
-        For Each Pic As String In PicFiles
-            Dim Ext As String = System.IO.Path.GetExtension(Pic).ToLower()
-            If Ext = ".jpg" Or Ext = ".bmp" Then
-                Dim Itm As New ListViewItem(System.IO.Path.GetFileName(Pic))
-                Itm.Tag = Pic
-                ListView1.Items.Add(Itm)
-            End If
-        Next
-    End Sub
-
     Private Sub TreeView2_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeView2.AfterSelect
-        PhotoFiles(e.Node.Tag)
+        Label16.Text = ""
+        ListPhotos(ListView1, e.Node.Tag)
     End Sub
 
     Private Sub ListView1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.SelectedIndexChanged

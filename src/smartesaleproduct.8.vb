@@ -12,7 +12,7 @@ Partial Public Class smartesaleproduct
     End Sub
 
     Private Sub MenuItem75_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem75.Click
-        ProductList()
+        ShowList(Panel1)
     End Sub
 
     ''' <summary>
@@ -35,7 +35,7 @@ Partial Public Class smartesaleproduct
     End Sub
 
     Private Sub MenuItem81_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem81.Click
-        ProductList()
+        ShowList(Panel1)
     End Sub
 
     ''' <summary>
@@ -86,22 +86,7 @@ Partial Public Class smartesaleproduct
             StorePhoto(NewestPhoto(), RunDataDirProductJpg, TextBox3.Text)
         End If
         Dismain()
-        ProductList()
-    End Sub
-
-    ''' <summary>
-    ''' Leaves the edit panel for the list, with MainMenu1 and toolbar buttons 0 to 6 as Load shows
-    ''' them.
-    ''' </summary>
-    Sub ProductList()
-        Me.Panel1.Visible = False
-        Me.Panelp2.Visible = True
-        Me.Menu = MainMenu1
-        Dim Tb As Integer
-        For Tb = 0 To 6
-            Me.ToolBar1.Buttons(Tb).Visible = True
-        Next
-        DisIma(0)
+        ShowList(Panel1)
     End Sub
 
     ''' <summary>
@@ -278,44 +263,24 @@ Partial Public Class smartesaleproduct
         EClo4 = 18
     End Sub
 
-    Private Sub MenuItem18_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem18.Click
-        Cuttext()
+    '剪切
+    Private Sub MenuItem18_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem18.Click, MenuItem24.Click
+        Cuttext(EditBox())
     End Sub
 
-    Private Sub MenuItem19_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem19.Click
-        Copytext()
+    '复制
+    Private Sub MenuItem19_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem19.Click, MenuItem26.Click, MenuItem193.Click
+        Copytext(EditBox())
     End Sub
 
-    Private Sub MenuItem20_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem20.Click
-        Pasttext()
+    '粘贴
+    Private Sub MenuItem20_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem20.Click, MenuItem28.Click, MenuItem194.Click
+        Pasttext(EditBox())
     End Sub
 
-    Private Sub MenuItem21_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem21.Click
-        Salltext()
-    End Sub
-
-    Private Sub MenuItem24_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem24.Click
-        Cuttext()
-    End Sub
-
-    Private Sub MenuItem26_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem26.Click
-        Copytext()
-    End Sub
-
-    Private Sub MenuItem28_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem28.Click
-        Pasttext()
-    End Sub
-
-    Private Sub MenuItem29_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem29.Click
-        Salltext()
-    End Sub
-
-    Private Sub MenuItem193_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem193.Click
-        Copytext()
-    End Sub
-
-    Private Sub MenuItem194_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem194.Click
-        Pasttext()
+    '全部选定
+    Private Sub MenuItem21_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem21.Click, MenuItem29.Click
+        Salltext(EditBox())
     End Sub
 
     ''' <summary>
@@ -344,39 +309,6 @@ Partial Public Class smartesaleproduct
         End Select
         Return Nothing
     End Function
-
-    Sub Cuttext()
-        Dim Box As TextBox = EditBox()
-        If Box IsNot Nothing Then
-            OpenNETCF.Windows.Forms.Clipboard.SetClipboardText(Box.SelectedText)
-            Box.SelectedText = ""
-        End If
-    End Sub
-
-    Sub Copytext()
-        Dim Box As TextBox = EditBox()
-        If Box IsNot Nothing Then
-            OpenNETCF.Windows.Forms.Clipboard.SetClipboardText(Box.SelectedText)
-        End If
-    End Sub
-
-    ''' <summary>
-    ''' Replaces the selection of the box in EClo4 with the clipboard text.
-    ''' </summary>
-    Sub Pasttext()
-        Dim Box As TextBox = EditBox()
-        If Box IsNot Nothing Then
-            Box.SelectedText = OpenNETCF.Windows.Forms.Clipboard.GetClipboardText()
-        End If
-    End Sub
-
-    Sub Salltext()
-        Dim Box As TextBox = EditBox()
-        If Box IsNot Nothing Then
-            Box.SelectionStart = 0
-            Box.SelectionLength = Box.Text.Length
-        End If
-    End Sub
 
 #End Region
 

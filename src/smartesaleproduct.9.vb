@@ -150,22 +150,12 @@ Partial Public Class smartesaleproduct
     End Sub
 
     ''' <summary>
-    ''' Adds a node for every folder in Folder, with its own folders below it.
-    ''' </summary>
-    Sub AddFolders(ByVal Nodes As TreeNodeCollection, ByVal Folder As String)
-        For Each SubFolder As String In System.IO.Directory.GetDirectories(Folder)
-            Dim Node As TreeNode = Nodes.Add(System.IO.Path.GetFileName(SubFolder))
-            AddFolders(Node.Nodes, SubFolder)
-        Next
-    End Sub
-
-    ''' <summary>
     ''' Writes the table as shown in the checked formats to the selected folder.
     ''' </summary>
     Private Sub MenuItem108_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem108.Click
         Dim Folder As String = RunDataDir
         If TreeView1.SelectedNode IsNot Nothing Then
-            Folder = RunDataDir & "\" & TreeView1.SelectedNode.FullPath
+            Folder = TreeView1.SelectedNode.Tag
         End If
         Dim Written As List(Of String) = WriteTable(TableView, Folder, TextBox18.Text, CheckBox6.Checked, CheckBox7.Checked, CheckBox8.Checked, CheckBox1.Checked)
         Label27.Text = "已写入: " & String.Join(" ", Written.Select(Function(FileName) System.IO.Path.GetFileName(FileName)))
