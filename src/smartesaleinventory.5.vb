@@ -222,6 +222,8 @@ Partial Public Class smartesaleinventory
 
             Else
                 DataSeqNo = 0
+                DataLong = 0
+                FillerSt3 = ""
                 Me.Text = CountTitleName & "0/0"
             End If
         End If
@@ -398,6 +400,7 @@ Partial Public Class smartesaleinventory
 
             Else
                 DataSeqNo = 0
+                DataLong = 0
                 Me.Text = CountTitleName & "0/0"
             End If
         End If
@@ -516,6 +519,7 @@ Partial Public Class smartesaleinventory
 
             Else
                 DataSeqNo = 0
+                DataLong = 0
                 Me.Text = CountTitleName & "0/0"
             End If
         End If

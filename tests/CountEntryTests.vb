@@ -22,9 +22,12 @@ Public Class CountEntryTests
         Field(inventory, "Button3").PerformClick()
     End Sub
 
-    ''' <summary>The count file's records, without its line break.</summary>
+    ''' <summary>The count file's records, without the CR LF that ends the file.</summary>
     Private Shared Function Shop(Optional ByVal name As String = "shop.dtb") As String
-        Return If(File.Exists(DataPath("inventory/" & name)), File.ReadAllText(DataPath("inventory/" & name)).TrimEnd(ChrW(13), ChrW(10)), "")
+        If Not File.Exists(DataPath("inventory/" & name)) Then Return ""
+        Dim text As String = File.ReadAllText(DataPath("inventory/" & name))
+        Assert.EndsWith(vbCrLf, text)
+        Return text.Substring(0, text.Length - 2)
     End Function
 
     <Fact>
@@ -41,6 +44,23 @@ Public Class CountEntryTests
         Assert.StartsWith("Pear 111 2.5", Field(inventory, "Label30").Text)
         Assert.Equal("", Field(inventory, "TextBox4").Text)
         Assert.Empty(Messages)
+        inventory.Close()
+    End Sub
+
+    <Fact>
+    Sub AnEmptiedCountFileIsBlankInTheViewAndTakesANewRecord()
+        Dim twoRecords As String = CountRecord("A", "pc", "2026/12/01", "1", 100, 0, 0) & CountRecord("B", "pc", "2026/12/01", "2", 100, 0, 0) & vbCrLf
+        Dim inventory As Form = Entry(False, "0,0,1,0,0,2,0", "inventory/full.dtb", twoRecords, "inventory/shop.dtb", vbCrLf)
+        Field(inventory, "Button4").PerformClick()
+        Field(inventory, "TextBox1").Text = "full"
+        Field(inventory, "MenuItem10").PerformClick()
+        Field(inventory, "MenuItem5").PerformClick()
+        Field(inventory, "TextBox1").Text = "shop"
+        Field(inventory, "MenuItem10").PerformClick()
+        Assert.Equal({"无法打开文件或者数据是空白."}, Messages)
+        Field(inventory, "MenuItem12").PerformClick()
+        Save(inventory, "Pear", "1")
+        Assert.Equal(CountRecord("Pear", "box", Today, "111", 100, 120, 120), Shop())
         inventory.Close()
     End Sub
 
