@@ -1,50 +1,8 @@
 Partial Public Class smartesaleproduct
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' The screen a photo panel was opened from: its panel, menu, title and shown toolbar buttons.
-    ''' </summary>
-    Class PhotoScreen
-        Public Panel As Panel
-        Public Menu As MainMenu
-        Public Title As String
-        Public Buttons As New List(Of ToolBarButton)
-    End Class
     Dim Photop1Back As PhotoScreen
     Dim Photop4Back As PhotoScreen
-
-    ''' <summary>
-    ''' Hides the screen From, shows Target at 0,0 with its menu and title, and returns what is needed
-    ''' to go back.
-    ''' </summary>
-    Function PhotoPanel(ByVal Target As Panel, ByVal TargetMenu As MainMenu, ByVal Title As String, ByVal From As Panel) As PhotoScreen
-        PhotoPanel = New PhotoScreen
-        PhotoPanel.Panel = From
-        PhotoPanel.Menu = Me.Menu
-        PhotoPanel.Title = Me.Text
-        For Each Tbutton As ToolBarButton In ToolBar1.Buttons
-            If Tbutton.Visible Then PhotoPanel.Buttons.Add(Tbutton)
-        Next
-        ToolBarF()
-        From.Visible = False
-        Dim PanelPoint101 As New Point
-        PanelPoint101.X = 0
-        PanelPoint101.Y = 0
-        Target.Location = PanelPoint101
-        Target.Visible = True
-        Me.Menu = TargetMenu
-        Me.Text = Title
-    End Function
-
-    Sub PhotoReturn(ByVal Target As Panel, ByVal Back As PhotoScreen)
-        Target.Visible = False
-        Back.Panel.Visible = True
-        Me.Menu = Back.Menu
-        Me.Text = Back.Title
-        For Each Tbutton As ToolBarButton In Back.Buttons
-            Tbutton.Visible = True
-        Next
-    End Sub
 
     ''' <summary>
     ''' The record a photo belongs to: the one being edited on Panel1 (TextBox3), else the one under
@@ -92,7 +50,7 @@ Partial Public Class smartesaleproduct
             PictureBox2.Visible = False
             Label18.Text = "没有相片图文件."
         End If
-        Photop1Back = PhotoPanel(Panelp1, MainMenu5, "相片图文件", From)
+        Photop1Back = PhotoScreen.Open(Me, ToolBar1, Panelp1, MainMenu5, "相片图文件", From)
     End Sub
 
     '显示相片图文件
@@ -119,7 +77,7 @@ Partial Public Class smartesaleproduct
     '关闭
     Private Sub MenuItem67_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem67.Click
         PictureBox2.Image = Nothing
-        PhotoReturn(Panelp1, Photop1Back)
+        Photop1Back.Restore(Me, Panelp1)
     End Sub
 
     '存入相片图文件(本程序内定目录)
@@ -144,7 +102,7 @@ Partial Public Class smartesaleproduct
         AddFolders(Root.Nodes, RunDataDirJpg)
         TreeView2.Nodes.Add(Root)
         Root.ExpandAll()
-        Photop4Back = PhotoPanel(Panelp4, MainMenu17, "自行选择图文件", From)
+        Photop4Back = PhotoScreen.Open(Me, ToolBar1, Panelp4, MainMenu17, "自行选择图文件", From)
         TreeView2.SelectedNode = Root
         TreeView2.Focus()
     End Sub
@@ -182,7 +140,7 @@ Partial Public Class smartesaleproduct
 
     '关闭
     Private Sub MenuItem205_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem205.Click
-        PhotoReturn(Panelp4, Photop4Back)
+        Photop4Back.Restore(Me, Panelp4)
     End Sub
 
 End Class
