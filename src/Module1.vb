@@ -128,10 +128,10 @@ Module Module1
 
 	''' <summary>
 	''' Stores an image as a record's photo, Folder\name.jpg with the name trimmed. False when there is no
-	''' image to store.
+	''' image to store, or no name to store it under.
 	''' </summary>
 	Public Function StorePhoto(ByVal Source As String, ByVal Folder As String, ByVal RecName As String) As Boolean
-		If Source = "" OrElse Not System.IO.File.Exists(Source) Then Return False
+		If Trim(RecName) = "" OrElse Source = "" OrElse Not System.IO.File.Exists(Source) Then Return False
 		System.IO.File.Copy(Source, Folder & "\" & Trim(RecName) & ".jpg", True)
 		Return True
 	End Function

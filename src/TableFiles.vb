@@ -6,12 +6,20 @@ Module TableFiles
 
     ''' <summary>
     ''' Writes the rows of View, in the order shown, to Folder\FileName.txt (tab-separated), .csv
-    ''' and .xml as chosen; Header puts the column names first in the .txt and .csv files. Returns
-    ''' the files written.
+    ''' and .xml as chosen, each value trimmed of the padding that aligns it in the grid; Header
+    ''' puts the column names first in the .txt and .csv files. Returns the files written, or
+    ''' Nothing after a message when FileName is empty.
     ''' </summary>
     Public Function WriteTable(ByVal View As DataView, ByVal Folder As String, ByVal FileName As String, ByVal Txt As Boolean, ByVal Csv As Boolean, ByVal Xml As Boolean, ByVal Header As Boolean) As List(Of String)
+        If Trim(FileName) = "" Then
+            MsgBox("文件名是空白.", CType(0, Short), "提示")
+            Return Nothing
+        End If
         Dim Written As New List(Of String)
         Dim Shown As DataTable = View.ToTable()
+        For Each Row As DataRow In Shown.Rows
+            Row.ItemArray = Row.ItemArray.Select(Function(Cell) CObj(Trim(Cell.ToString()))).ToArray()
+        Next
         If Txt Then Written.Add(WriteDelimited(Shown, Folder & "\" & FileName & ".txt", vbTab, Header))
         If Csv Then Written.Add(WriteDelimited(Shown, Folder & "\" & FileName & ".csv", ",", Header))
         If Xml Then
@@ -40,6 +48,14 @@ Module TableFiles
     Private Function Quoted(ByVal Value As String, ByVal Separator As String) As String
         If Value.Contains(Separator) Then Return Chr(34) & Value & Chr(34)
         Return Value
+    End Function
+
+    ''' <summary>
+    ''' Text with the characters that a LIKE pattern reads as wildcards or brackets put in brackets,
+    ''' so that a filter matches it as typed.
+    ''' </summary>
+    Public Function LikeEscaped(ByVal Text As String) As String
+        Return System.Text.RegularExpressions.Regex.Replace(Text, "[\[\]*%]", "[$0]")
     End Function
 
     ''' <summary>

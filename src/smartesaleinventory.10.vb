@@ -22,7 +22,8 @@ Partial Public Class smartesaleinventory
     '显示
     ''' <summary>
     ''' Builds L_DataSet5 from the open file's records, in file order, and shows it unfiltered in
-    ''' DataGrid3, the view's toolbar hidden. Row i of the table is record i of FillerSt3.
+    ''' DataGrid3, the view's toolbar hidden. Row i of the table is record i of FillerSt3. The numbers
+    ''' are left-padded with spaces, as MenuItem70's totals are, so that they sort by value.
     ''' </summary>
     Private Sub MenuItem23_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem23.Click
         ShowWaitCursor()
@@ -35,15 +36,16 @@ Partial Public Class smartesaleinventory
         For I = 0 To ButtomRecord - 1
             Dim Rec As String = FillerSt3.Substring(I * 100, 100)
             m_Table.Rows.Add(Trim(Rec.Substring(2, 24)), Trim(Rec.Substring(26, 4)), Trim(Rec.Substring(30, 14)), Trim(Rec.Substring(44, 20)),
-                FormatNumber(CLng(Rec.Substring(64, 10)) / 100, DotNo, TriState.True, TriState.True, TriState.True),
-                FormatNumber(CLng(Rec.Substring(74, 10)) / 100, 2, TriState.True, TriState.True, TriState.True),
-                FormatNumber(CLng(Rec.Substring(84, 10)) / 100, 2, TriState.True, TriState.True, TriState.True))
+                FormatNumber(CLng(Rec.Substring(64, 10)) / 100, DotNo, TriState.True, TriState.True, TriState.True).PadLeft(13),
+                FormatNumber(CLng(Rec.Substring(74, 10)) / 100, 2, TriState.True, TriState.True, TriState.True).PadLeft(13),
+                FormatNumber(CLng(Rec.Substring(84, 10)) / 100, 2, TriState.True, TriState.True, TriState.True).PadLeft(13))
         Next
         L_DataSet5.Tables.Add(m_Table)
         L_DataSet5.AcceptChanges()
         FillerS3 = TextBox1.Text
         FillerSeqSearch = ""
         l_DataView22 = New DataView(L_DataSet5.Tables(0))
+        l_DataView22.AllowNew = False
         l_DataView22.RowFilter = FillerSeqSearch
         Panel7.Location = New Point(0, 0)
         Panel7.Visible = True
@@ -79,17 +81,18 @@ Partial Public Class smartesaleinventory
     End Sub
 
     ''' <summary>
-    ''' Filters the cursor column by Before, TextBox13's text and After (a new filter, or added to
-    ''' the last with AND) and keeps that text first in its history.
+    ''' Filters the cursor column, trimmed, by Before, TextBox13's text as typed and After (a new
+    ''' filter, or added to the last with AND) and keeps that text first in its history.
     ''' </summary>
     Sub GridFilter(ByVal Before As String, ByVal After As String, ByVal AddTo As Boolean)
-        Dim Condition As String = "[" & GridColumnName() & "] " & Before & Replace(TextBox13.Text, "'", "''") & After
+        Dim Typed As String = Replace(TextBox13.Text, "'", "''")
+        If Before.StartsWith("LIKE") Then Typed = LikeEscaped(Typed)
+        Dim Condition As String = "TRIM([" & GridColumnName() & "]) " & Before & Typed & After
         If AddTo And FillerSeqSearch <> "" Then
-            FillerSeqSearch = FillerSeqSearch & " AND " & Condition
-        Else
-            FillerSeqSearch = Condition
+            Condition = FillerSeqSearch & " AND " & Condition
         End If
-        l_DataView22.RowFilter = FillerSeqSearch
+        l_DataView22.RowFilter = Condition
+        FillerSeqSearch = Condition
         KeepHistory(RunDataDir & "\smartinventorytext13.txt", TextBox13.Text)
         ShowGridTitle()
     End Sub
@@ -154,21 +157,25 @@ Partial Public Class smartesaleinventory
         AddFolders(TreeView1.Nodes, RunDataDir)
         TextBox18.Text = FillerS3
         Label27.Text = ""
+        Label27.SendToBack()
         Panel5.Location = New Point(0, 0)
         Panel5.Visible = True
+        Panel5.BringToFront()
         Me.Menu = MnuBar8
         TextBox18.Focus()
     End Sub
 
     ''' <summary>
-    ''' Writes the export table into the chosen folder (RunDataDir if none) and tells in Label27
-    ''' what was written.
+    ''' Writes the export table into the chosen folder (RunDataDir if none) and tells in Label27,
+    ''' shown above the folder tree, what was written. Nothing when the file name is empty.
     ''' </summary>
     Function WriteExport() As List(Of String)
         Dim Folder As String = RunDataDir
         If TreeView1.SelectedNode IsNot Nothing Then Folder = TreeView1.SelectedNode.Tag
         MailFiles = WriteTable(ExportView, Folder, TextBox18.Text, CheckBox6.Checked, CheckBox7.Checked, CheckBox8.Checked, CheckBox1.Checked)
+        If MailFiles Is Nothing Then Return Nothing
         Label27.Text = "已写文件: " & String.Join(", ", MailFiles.Select(Function(F) System.IO.Path.GetFileName(F)))
+        Label27.BringToFront()
         Return MailFiles
     End Function
 
@@ -183,7 +190,7 @@ Partial Public Class smartesaleinventory
     ''' offered, ActiveSync when there are none.
     ''' </summary>
     Private Sub MenuItem65_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem65.Click
-        WriteExport()
+        If WriteExport() Is Nothing Then Exit Sub
         Dim Accounts As List(Of String) = ReadHistory(RunDataDir & "\smartinventorymailservice.txt")
         If Accounts.Count = 0 Then Accounts.Add("ActiveSync")
         ComboBox6.Items.Clear()
@@ -194,6 +201,7 @@ Partial Public Class smartesaleinventory
         ListBox1.Visible = False
         Panel9.Location = New Point(0, 0)
         Panel9.Visible = True
+        Panel9.BringToFront()
         Me.Menu = MainMenu9
         TextBox11.Focus()
     End Sub

@@ -54,11 +54,13 @@ Partial Public Class smartesaleinventory
 
     '显示相片图文件
     Private Sub MenuItem52_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem52.Click
+        If ButtomRecord = 0 Then Exit Sub
         PhotoShow(RunDataInventoryJPG & "\" & PhotoRecordName(False) & ".jpg", Panelp2)
     End Sub
 
     '删除相片图文件
     Private Sub MenuItem53_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem53.Click
+        If ButtomRecord = 0 Then Exit Sub
         Dim PhotoFile As String = RunDataInventoryJPG & "\" & PhotoRecordName(False) & ".jpg"
         If System.IO.File.Exists(PhotoFile) = False Then
             MsgBox("没有相片图文件.", CType(0, Short), "提示")
@@ -81,6 +83,7 @@ Partial Public Class smartesaleinventory
 
     '存入相片图文件(本程序内定目录)
     Private Sub MenuItem210_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem210.Click
+        If ButtomRecord = 0 Then Exit Sub
         PhotoSave(NewestPhoto(), PhotoRecordName(False), "本程序内定目录没有相片图文件.")
     End Sub
 
@@ -119,6 +122,7 @@ Partial Public Class smartesaleinventory
 
     '自行选择图文件存入
     Private Sub MenuItem211_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem211.Click
+        If ButtomRecord = 0 Then Exit Sub
         PhotoChooser(Panelp2)
     End Sub
 

@@ -229,10 +229,6 @@ Partial Public Class smartesaleinventory
         End If
 
 
-        Dim Count1 As Integer
-        Dim Price0 As Double
-        Dim CP0 As Double
-        Dim CP1 As Double
         If FillerSt3 = "" Then
             ShowWaitCursor1()
             MsgBox("无法打开文件或者数据是空白.", CType(0, Short), "提示")
@@ -254,32 +250,8 @@ Partial Public Class smartesaleinventory
                 ShowWaitCursor1()
                 MsgBox("超过5000笔数据,请打开新的数据文件.", CType(0, Short), "提示")
             End If
-            CP0 = 0 : CP1 = 0
             ShowWaitCursor()
-            Count1 = 0
-            ' Do...Loop While runs the body before testing, stepping through records at offsets 0,
-            ' 100, 200 and so on below DataLong.
-            Do
-                Dim Filler1 As String
-                ' The 10 characters at offset 64 of each record hold an amount scaled by 100;
-                ' "0000012345" reads as 123.45 and is summed into CP1.
-                Filler1 = FillerSt3.Substring(Count1 + 64, 10)
-                Price0 = CType(Filler1, Long) / 100
-                ' The 10 characters at offset 84 are summed into CP0 the same way.
-                Filler1 = FillerSt3.Substring(Count1 + 84, 10)
-                CP0 = CP0 + CType(Filler1, Long) / 100 'CST
-                CP1 = CP1 + Price0 'SST
-                Count1 = Count1 + 100
-            Loop While Count1 < DataLong
-            DisPlayNo(12) = FormatNumber(CP1, 2, True, True, True)
-            If CP1 > 0 Then
-                ' The ratio is only computed when CP1 is positive; otherwise 0.00 is shown instead
-                ' of dividing by zero.
-                DisPlayNo(13) = FormatNumber(CP0 / CP1, 2, True, True, True)
-            Else
-                DisPlayNo(13) = "0.00"
-            End If
-            DisPlayNo(14) = FormatNumber(CP0, 2, True, True, True)
+            SumTotals()
             ' Each record is 100 characters, so this is the record count: DataLong 1000 gives 10.
             ButtomRecord = Fix(DataLong / 100)
             ' With DataSeqNo 900 this also gives 10, the number of the last record counted from 1.
@@ -320,6 +292,42 @@ Partial Public Class smartesaleinventory
         End If
 
 
+    End Sub
+
+    ''' <summary>
+    ''' The view's totals DisPlayNo(12) to (14) from the records of FillerSt3, when a file is opened
+    ''' and after a record is changed or deleted.
+    ''' </summary>
+    Sub SumTotals()
+        Dim Count1 As Integer
+        Dim Price0 As Double
+        Dim CP0 As Double
+        Dim CP1 As Double
+        CP0 = 0 : CP1 = 0
+        Count1 = 0
+        ' Steps through records at offsets 0, 100, 200 and so on below DataLong; an emptied file
+        ' gives zero totals.
+        Do While Count1 < DataLong
+            Dim Filler1 As String
+            ' The 10 characters at offset 64 of each record hold an amount scaled by 100;
+            ' "0000012345" reads as 123.45 and is summed into CP1.
+            Filler1 = FillerSt3.Substring(Count1 + 64, 10)
+            Price0 = CType(Filler1, Long) / 100
+            ' The 10 characters at offset 84 are summed into CP0 the same way.
+            Filler1 = FillerSt3.Substring(Count1 + 84, 10)
+            CP0 = CP0 + CType(Filler1, Long) / 100 'CST
+            CP1 = CP1 + Price0 'SST
+            Count1 = Count1 + 100
+        Loop
+        DisPlayNo(12) = FormatNumber(CP1, 2, True, True, True)
+        If CP1 > 0 Then
+            ' The ratio is only computed when CP1 is positive; otherwise 0.00 is shown instead
+            ' of dividing by zero.
+            DisPlayNo(13) = FormatNumber(CP0 / CP1, 2, True, True, True)
+        Else
+            DisPlayNo(13) = "0.00"
+        End If
+        DisPlayNo(14) = FormatNumber(CP0, 2, True, True, True)
     End Sub
     '产品
     Private Sub MenuItem12_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem12.Click

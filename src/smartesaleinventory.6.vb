@@ -30,6 +30,7 @@ Partial Public Class smartesaleinventory
     Private Sub MenuItem70_Click(sender As Object, e As EventArgs) Handles MenuItem70.Click
         ShowWaitCursor()
         l_DataView22 = New DataView(L_DataSet5.Tables(0))
+        l_DataView22.AllowNew = False
         Dim I, J As Integer
         Dim wGrossWeight, wNetWeight As Double
         Dim sortColIndex As Integer

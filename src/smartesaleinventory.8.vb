@@ -43,6 +43,7 @@ Partial Public Class smartesaleinventory
 
     '修改数据
     Private Sub MenuItem13_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem13.Click
+        If ButtomRecord = 0 Then Exit Sub
         DataSeqNo = (Countd1 + UpButtom) * 100
         Dim Rec As String = FillerSt3.Substring(DataSeqNo, 100)
         TextBox3.Text = Trim(Rec.Substring(2, 24))
@@ -98,6 +99,7 @@ Partial Public Class smartesaleinventory
         ShowWaitCursor()
         CountWriteFile()
         ShowWaitCursor1()
+        SumTotals()
         ReturnToView()
     End Sub
 
@@ -153,6 +155,7 @@ Partial Public Class smartesaleinventory
 
     '删除
     Private Sub MenuItem32_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem32.Click
+        If ButtomRecord = 0 Then Exit Sub
         Dim ii As Integer
         ii = MsgBox("确定删除吗?", MsgBoxStyle.YesNo, "提示")
         If ii = 7 Then
@@ -169,6 +172,7 @@ Partial Public Class smartesaleinventory
         ShowWaitCursor()
         CountWriteFile()
         ShowWaitCursor1()
+        SumTotals()
         MoveViewCursor(Countd1 + UpButtom, Countd1)
         If ButtomRecord = 0 Then
             Me.Text = CountTitleName & "0/0"

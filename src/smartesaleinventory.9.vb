@@ -16,9 +16,10 @@ Partial Public Class smartesaleinventory
             MsgBox("请输入盘点数量.", CType(0, Short), "提示")
             Exit Sub
         End If
-        If IsNumeric(Quantity) = False Then
+        ' Quantity, price and amount are whole hundredths of at most 10 digits.
+        Dim Quantity100 As String = CountHundredths(TextBox10, "盘点数量")
+        If Quantity100 = "" Then
             Label19.Text = "没有保存."
-            MsgBox("盘点数量必须是数字.", CType(0, Short), "提示")
             Exit Sub
         End If
 
@@ -65,6 +66,12 @@ Partial Public Class smartesaleinventory
             If MenuItem35.Checked = True Then Price = CLng(Product.Substring(40, 10))
             Label17.Text = Trim(RecUnit)
         End If
+        Dim Amount As Double = Math.Round(CDbl(Quantity100) * Price / 100)
+        If Amount > 9999999999.0 Then
+            Label19.Text = "没有保存."
+            MsgBox("盘点金额(10个词元限制)", CType(0, Short), "提示")
+            Exit Sub
+        End If
 
         ' The typed key (name, or barcode when by barcode) is looked for among the saved records.
         If MenuItem45.Checked = True Then
@@ -92,12 +99,9 @@ Partial Public Class smartesaleinventory
             End If
         End If
 
-        ' Quantity, price and amount are whole hundredths.
-        Dim Quantity100 As Long = CLng(CDbl(Quantity) * 100)
-        Dim Amount As Long = CLng(Quantity100 * Price / 100)
         Dim Record As String = "^{" & RecName & RecUnit _
             & Now.ToString("yyyy/MM/dd", System.Globalization.CultureInfo.InvariantCulture).PadRight(14) & RecCode _
-            & Format(Quantity100, "0000000000") & Format(Price, "0000000000") & Format(Amount, "0000000000") & Space(6)
+            & Quantity100 & Format(Price, "0000000000") & Format(Amount, "0000000000") & Space(6)
         FillerSt3 = FillerSt3.Substring(0, DataLong) & Record & vbCrLf
         DataSeqNo = DataLong
         DataLong = DataLong + 100

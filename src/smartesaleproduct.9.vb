@@ -20,7 +20,8 @@ Partial Public Class smartesaleproduct
     Dim Lview1 As Integer = -1
 
     ''' <summary>
-    ''' Shows every product in DataGrid3, prices in money form, with no filter.
+    ''' Shows every product in DataGrid3, prices in money form left-padded with spaces so that they
+    ''' sort by value, with no filter.
     ''' </summary>
     Private Sub MenuItem17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem17.Click
         Call ShowWaitCursor()
@@ -33,11 +34,12 @@ Partial Public Class smartesaleproduct
         For Row = 0 To ButtomRecord - 1
             Rec = FillerSt3.Substring(Row * 100, 100)
             Table.Rows.Add(Trim(Rec.Substring(2, 24)), Trim(Rec.Substring(26, 4)), _
-                FormatNumber(CLng(Rec.Substring(30, 10)) / 100, 2, TriState.True, TriState.True, TriState.True), _
-                FormatNumber(CLng(Rec.Substring(40, 10)) / 100, 2, TriState.True, TriState.True, TriState.True), _
+                FormatNumber(CLng(Rec.Substring(30, 10)) / 100, 2, TriState.True, TriState.True, TriState.True).PadLeft(13), _
+                FormatNumber(CLng(Rec.Substring(40, 10)) / 100, 2, TriState.True, TriState.True, TriState.True).PadLeft(13), _
                 Trim(Rec.Substring(50, 20)), Trim(Rec.Substring(70, 30)))
         Next
         TableView = New DataView(Table)
+        TableView.AllowNew = False
         ToolBarF()
         Me.Panelp2.Visible = False
         Me.Panel7.Location = New Point(0, 0)
@@ -51,26 +53,27 @@ Partial Public Class smartesaleproduct
     End Sub
 
     ''' <summary>
-    ''' Sets the table's filter and shows the row count in the title.
+    ''' Sets the table's filter, kept in FillerSeqSearch once applied, and shows the row count in
+    ''' the title.
     ''' </summary>
     Sub FilterTable(ByVal Condition As String)
+        TableView.RowFilter = Condition
         FillerSeqSearch = Condition
-        TableView.RowFilter = FillerSeqSearch
         Me.Text = ProductDataName & ":1/" & TableView.Count
     End Sub
 
     ''' <summary>
-    ''' The current cell's column compared with TextBox13's text (LIKE '%text%', or equal), the
-    ''' text kept first in TextBox13's history.
+    ''' The current cell's column compared with TextBox13's text as typed (LIKE '%text%', or the
+    ''' trimmed column equal), the text kept first in TextBox13's history.
     ''' </summary>
     Function GridCondition(ByVal Equal As Boolean) As String
         KeepHistory(RunDataDir & "\smartproducttext13.txt", TextBox13.Text)
         Dim ColName As String = TableView.Table.Columns(DataGrid3.CurrentCell.ColumnNumber).ColumnName
         Dim Value As String = TextBox13.Text.Replace("'", "''")
         If Equal Then
-            Return ColName & " = '" & Value & "'"
+            Return "TRIM(" & ColName & ") = '" & Value & "'"
         End If
-        Return ColName & " LIKE '%" & Value & "%'"
+        Return ColName & " LIKE '%" & LikeEscaped(Value) & "%'"
     End Function
 
     Private Sub MenuItem54_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem54.Click
@@ -143,6 +146,7 @@ Partial Public Class smartesaleproduct
         AddFolders(TreeView1.Nodes, RunDataDir)
         TextBox18.Text = ProductDataName
         Label27.Text = ""
+        Label27.SendToBack()
         Me.Panel7.Visible = False
         Me.Panel5.Location = New Point(0, 0)
         Me.Panel5.Visible = True
@@ -158,7 +162,9 @@ Partial Public Class smartesaleproduct
             Folder = TreeView1.SelectedNode.Tag
         End If
         Dim Written As List(Of String) = WriteTable(TableView, Folder, TextBox18.Text, CheckBox6.Checked, CheckBox7.Checked, CheckBox8.Checked, CheckBox1.Checked)
+        If Written Is Nothing Then Exit Sub
         Label27.Text = "已写入: " & String.Join(" ", Written.Select(Function(FileName) System.IO.Path.GetFileName(FileName)))
+        Label27.BringToFront()
     End Sub
 
     Private Sub MenuItem107_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem107.Click

@@ -99,9 +99,11 @@ Public Class CountEntryTests
         Assert.Equal(CountRecord("Plum", "", Today, "", 100, 0, 0), Shop())
         inventory.Close()
 
-        inventory = Entry(True, "0,0,0,0,0,2,0")
+        ' A record with no name gets no photo, even with MenuItem33 checked.
+        inventory = Entry(True, "1,0,0,0,0,2,0", "jpg/new.jpg", "photo")
         Save(inventory, "333", "1")
         Assert.Equal(CountRecord("", "", Today, "333", 100, 0, 0), Shop())
+        Assert.Empty(Directory.GetFiles(DataPath("inventoryjpg")))
         inventory.Close()
     End Sub
 
@@ -131,11 +133,15 @@ Public Class CountEntryTests
     End Sub
 
     <Fact>
-    Sub AnEmptyOrNonNumberQuantityIsRefused()
+    Sub AQuantityOrAmountThatIsNoNumberOrOutsideTenDigitsIsRefused()
         Dim inventory As Form = Entry(False, "0,0,1,0,0,2,0")
         Save(inventory, "Apple", "")
         Save(inventory, "Apple", "two")
-        Assert.Equal({"请输入盘点数量.", "盘点数量必须是数字."}, Messages)
+        Save(inventory, "Apple", "-3")
+        Save(inventory, "Apple", "123456789")
+        Save(inventory, "Apple", "90000000")
+        Assert.Equal({"请输入盘点数量.", "盘点数量(必须是数字)", "盘点数量(10个词元限制)", "盘点数量(10个词元限制)", "盘点金额(10个词元限制)"}, Messages)
+        Assert.Equal("没有保存.", Field(inventory, "Label19").Text)
         Assert.Equal("", Shop())
         inventory.Close()
     End Sub

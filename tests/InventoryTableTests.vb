@@ -34,8 +34,8 @@ Public Class InventoryTableTests
         Assert.Equal(15S, Field(f, "Eclo11"))
         Dim table As DataTable = CType(Field(f, "L_DataSet5"), DataSet).Tables(0)
         Assert.Equal({"名称", "单位", "日期", "条码", "数量", "单价", "金额"}, table.Columns.Cast(Of DataColumn)().Select(Function(c) c.ColumnName))
-        Assert.Equal(New Object() {"Apple", "pc", "2026/12/01", "B015", "1.00", "2.50", "2.50"}, table.Rows(0).ItemArray)
-        Assert.Equal("37.50", Field(f, "DataGrid3")(14, 6))
+        Assert.Equal({"Apple", "pc", "2026/12/01", "B015", "1.00", "2.50", "2.50"}, table.Rows(0).ItemArray.Select(Function(c) Trim(c)))
+        Assert.Equal("37.50", Trim(Field(f, "DataGrid3")(14, 6)))
         f.Close()
     End Sub
 
@@ -43,6 +43,9 @@ Public Class InventoryTableTests
     Sub SortNewAddedAndExactFiltersWorkOnTheCursorColumn()
         Dim f As Form = OpenView()
         Field(f, "MenuItem23").PerformClick()
+        Cell(f, 0, 4)
+        Field(f, "MenuItem54").PerformClick()
+        Assert.Equal({"1.00", "2.00", "3.00"}, Shown(f, "数量").Take(3).Select(Function(q) Trim(q)))
         Cell(f, 0, 3)
         Field(f, "MenuItem54").PerformClick()
         Assert.Equal("B001", Shown(f, "条码")(0))
@@ -60,6 +63,9 @@ Public Class InventoryTableTests
         Field(f, "MenuItem6").PerformClick()
         Assert.Equal({"B002", "B005", "B008", "B011", "B014"}, Shown(f, "条码"))
         Assert.Equal({"Pear", "01", "e"}, ReadHistory(DataPath("smartinventorytext13.txt")))
+        Field(f, "TextBox13").Text = "[x"
+        Field(f, "MenuItem4").PerformClick()
+        Assert.Equal("shop:1/0", f.Text)
         f.Close()
     End Sub
 
@@ -78,6 +84,17 @@ Public Class InventoryTableTests
         totals.CurrentCell = New DataGridCell(0, 1)
         Field(f, "MenuItem82").PerformClick()
         Assert.Equal({"Apple", "Pear", "Nut"}, rows().Select(Function(r) r.Split("|"c)(0)))
+
+        ' Export and mail opened from the totals show above them; 关闭 returns to the totals.
+        Dim z = Function(panel As String) f.Controls.GetChildIndex(Field(f, panel))
+        Field(f, "MenuItem78").PerformClick()
+        Assert.True(z("Panel5") < z("Panel10"))
+        Field(f, "MenuItem65").PerformClick()
+        Assert.True(z("Panel9") < z("Panel5"))
+        Field(f, "Button10").PerformClick()
+        Field(f, "MenuItem107").PerformClick()
+        Assert.Same(Field(f, "MainMenu8"), f.Menu)
+        Assert.True(Field(f, "Panel10").Visible)
         Field(f, "MenuItem69").PerformClick()
         Assert.Same(Field(f, "MainMenu2"), f.Menu)
         Assert.Equal("shop:1/7", f.Text)
@@ -87,6 +104,12 @@ Public Class InventoryTableTests
     <Fact>
     Sub TakingBackARowReturnsToThatRecordWhateverTheSort()
         Dim f As Form = OpenView()
+        Field(f, "MenuItem23").PerformClick()
+        Cell(f, 0, 3)
+        Field(f, "MenuItem54").PerformClick()
+        Cell(f, 15, 0)
+        Field(f, "MenuItem14").PerformClick()
+        Assert.Equal("盘点1/15", f.Text)
         Field(f, "MenuItem23").PerformClick()
         Cell(f, 0, 3)
         Field(f, "MenuItem54").PerformClick()
@@ -117,6 +140,7 @@ Public Class InventoryTableTests
         Field(f, "CheckBox6").Checked = True
         Field(f, "CheckBox7").Checked = True
         Field(f, "MenuItem64").PerformClick()
+        Assert.True(Field(f, "Panel5").Controls.GetChildIndex(Field(f, "Label27")) < Field(f, "Panel5").Controls.GetChildIndex(tree))
         Dim first As String() = {"Nut", "pc", "2026/12/01", "B001", "15.00", "2.50", "37.50"}
         Dim txt As String() = File.ReadAllLines(DataPath("temp/out.txt"))
         Assert.Equal(5, txt.Length)
@@ -135,6 +159,9 @@ Public Class InventoryTableTests
         xml.ReadXml(DataPath("temp/out.xml"))
         Assert.Equal(5, xml.Tables(0).Rows.Count)
         Assert.Equal(first, xml.Tables(0).Rows(0).ItemArray.Select(Function(c) CStr(c)))
+        Field(f, "TextBox18").Text = ""
+        Field(f, "MenuItem64").PerformClick()
+        Assert.Equal({"文件名是空白."}, Messages)
         Field(f, "MenuItem107").PerformClick()
         Assert.False(Field(f, "Panel5").Visible)
         Assert.Same(Field(f, "MainMenu2"), f.Menu)

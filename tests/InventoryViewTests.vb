@@ -120,6 +120,7 @@ Public Class InventoryViewTests
         Assert.Same(Field(inventory, "MainMenu3"), inventory.Menu)
         Assert.Equal("盘点2/15", inventory.Text)
         Assert.StartsWith("B~Pear~2026/12/24~B002~pc~3.50~2.50~8.75~", DisPlayNo(1))
+        Assert.Equal({"121.50", "2.50", "303.75"}, DisPlayNo.Skip(12).Take(3))
         inventory.Close()
     End Sub
 
@@ -167,6 +168,7 @@ Public Class InventoryViewTests
         Assert.True(File.Exists(Backup()))
         Assert.Equal("盘点1/14", inventory.Text)
         Assert.StartsWith("B~Item02~", DisPlayNo(0))
+        Assert.Equal({"119.00", "2.50", "297.50"}, DisPlayNo.Skip(12).Take(3))
 
         ' Deleting the last record moves the cursor back onto the new last one.
         Press(inventory, 6)
@@ -174,6 +176,27 @@ Public Class InventoryViewTests
         Field(inventory, "MenuItem32").PerformClick()
         Assert.Equal(1300, CountFile().Length)
         Assert.Equal("盘点13/13", inventory.Text)
+        inventory.Close()
+    End Sub
+
+    <Fact>
+    Sub AViewEmptiedByDeleteHasZeroTotalsAndItsRecordMenusDoNothing()
+        Dim inventory As Form = Open("", "inventory/shop.dtb", CountRecord("Only", "pc", "2026/12/01", "1", 100, 250, 250) & vbCrLf, "jpg/new.jpg", "photo")
+        Field(inventory, "TextBox1").Text = "shop"
+        Field(inventory, "MenuItem10").PerformClick()
+        Reply(DialogResult.Yes, DialogResult.Yes)
+        Field(inventory, "MenuItem32").PerformClick()
+        Assert.Equal("盘点0/0", inventory.Text)
+        Assert.Equal({"0.00", "0.00", "0.00"}, DisPlayNo.Skip(12).Take(3))
+        Press(inventory, 7)
+        For Each item As String In {"MenuItem13", "MenuItem32", "MenuItem52", "MenuItem53", "MenuItem210", "MenuItem211"}
+            Field(inventory, item).PerformClick()
+        Next
+        Assert.Equal(2, Messages.Count)
+        Assert.True(Field(inventory, "Panelp2").Visible)
+        Assert.Same(Field(inventory, "MainMenu3"), inventory.Menu)
+        Assert.Empty(Directory.GetFiles(DataPath("inventoryjpg")))
+        Assert.Equal("", CountFile())
         inventory.Close()
     End Sub
 

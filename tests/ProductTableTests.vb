@@ -33,7 +33,7 @@ Public Class ProductTableTests
         Assert.Same(Field(product, "MainMenu2"), product.Menu)
         Assert.Equal("product:1/12", product.Text)
         Dim grid As DataGrid = Field(product, "DataGrid3")
-        Assert.Equal({"Pear", "kg", "12.00", "1,234.56", "B11", "r11"}, Enumerable.Range(0, 6).Select(Function(c) CStr(grid(11, c))).ToArray())
+        Assert.Equal({"Pear", "kg", "12.00", "1,234.56", "B11", "r11"}, Enumerable.Range(0, 6).Select(Function(c) Trim(grid(11, c))).ToArray())
         Assert.Equal(Names, Shown(product, 0))
         product.Close()
     End Sub
@@ -45,6 +45,10 @@ Public Class ProductTableTests
         Field(product, "DataGrid3").CurrentCell = New DataGridCell(0, 5)
         Field(product, "MenuItem54").PerformClick()
         Assert.Equal({"Apple", "Banana", "Peach", "Pear", "Cherry", "Date", "Fig", "Grape", "Kiwi", "Lemon", "Mango", "Melon"}, Shown(product, 0))
+        Field(product, "DataGrid3").CurrentCell = New DataGridCell(0, 3)
+        Field(product, "MenuItem54").PerformClick()
+        Assert.Equal({"Apple", "Banana", "Cherry"}, Shown(product, 0).Take(3))
+        Assert.Equal("Pear", Shown(product, 0).Last())
 
         Filter(product, 0, "an", "MenuItem27")
         Assert.Equal({"Banana", "Mango"}, Shown(product, 0))
@@ -56,6 +60,12 @@ Public Class ProductTableTests
         Filter(product, 3, "1,234.56", "MenuItem6")
         Assert.Equal({"Pear"}, Shown(product, 0))
         Assert.Equal({"1,234.56", "kg", "e", "an"}, ReadHistory(DataPath("smartproducttext13.txt")))
+        ' LIKE's own characters are matched as typed.
+        Filter(product, 0, "[x", "MenuItem4")
+        Assert.Equal("product:1/0", product.Text)
+        Field(product, "TextBox13").Text = "%"
+        Field(product, "MenuItem27").PerformClick()
+        Assert.Empty(Shown(product, 0))
         product.Close()
     End Sub
 
@@ -81,6 +91,12 @@ Public Class ProductTableTests
         Field(product, "MenuItem14").PerformClick()
         Assert.Equal("盘点12/12", product.Text)
         Assert.StartsWith("B~Pear~", DisPlayNo(5))
+
+        ' The grid offers no blank new row below the last.
+        Field(product, "MenuItem17").PerformClick()
+        grid.CurrentCell = New DataGridCell(12, 0)
+        Field(product, "MenuItem14").PerformClick()
+        Assert.StartsWith("^{", Field(product, "EditFillerText"))
         product.Close()
     End Sub
 
@@ -104,6 +120,11 @@ Public Class ProductTableTests
         Assert.Contains("<名称>Pear</名称>", File.ReadAllText(DataPath("xml/product.xml")))
         Assert.False(File.Exists(DataPath("xml/product.txt")))
         Assert.Equal("已写入: product.csv product.xml", Field(product, "Label27").Text)
+        Dim exportPanel As Panel = Field(product, "Panel5")
+        Assert.True(exportPanel.Controls.GetChildIndex(Field(product, "Label27")) < exportPanel.Controls.GetChildIndex(tree))
+        Field(product, "TextBox18").Text = ""
+        Field(product, "MenuItem108").PerformClick()
+        Assert.Equal({"文件名是空白."}, Messages)
         Field(product, "MenuItem107").PerformClick()
         Assert.True(Field(product, "Panel7").Visible)
         Assert.Same(Field(product, "MainMenu2"), product.Menu)
