@@ -36,7 +36,7 @@ Module TableFiles
             sw.WriteLine(String.Join(Separator, Shown.Columns.Cast(Of DataColumn)().Select(Function(Col) Col.ColumnName)))
         End If
         For Each Row As DataRow In Shown.Rows
-            sw.WriteLine(String.Join(Separator, Row.ItemArray.Select(Function(Cell) Quoted(Trim(Cell.ToString()), Separator))))
+            sw.WriteLine(String.Join(Separator, Row.ItemArray.Select(Function(Cell) Quoted(Cell.ToString(), Separator))))
         Next
         sw.Close()
         Return Target

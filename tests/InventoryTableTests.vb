@@ -107,18 +107,18 @@ Public Class InventoryTableTests
         Field(f, "MenuItem23").PerformClick()
         Cell(f, 0, 3)
         Field(f, "MenuItem54").PerformClick()
-        Cell(f, 15, 0)
-        Field(f, "MenuItem14").PerformClick()
-        Assert.Equal("盘点1/15", f.Text)
-        Field(f, "MenuItem23").PerformClick()
-        Cell(f, 0, 3)
-        Field(f, "MenuItem54").PerformClick()
         Cell(f, 12, 0)
         Field(f, "MenuItem14").PerformClick()
         Assert.False(Field(f, "Panel7").Visible)
         Assert.Same(Field(f, "MainMenu3"), f.Menu)
         Assert.Equal("盘点3/15", f.Text)
         Assert.StartsWith("B~Nut~2026/12/01~B013~", DisPlayNo(Field(f, "UpButtom")))
+
+        ' The table offers no blank new row below the last.
+        Field(f, "MenuItem23").PerformClick()
+        Cell(f, 15, 0)
+        Field(f, "MenuItem14").PerformClick()
+        Assert.Equal("盘点15/15", f.Text)
         f.Close()
     End Sub
 
