@@ -59,6 +59,18 @@ Module TableFiles
     End Function
 
     ''' <summary>
+    ''' Sets View's filter with Grid unbound, so that a filter leaving no rows does not stick Mono's
+    ''' DataGrid, then keeps the cursor's column when rows are shown.
+    ''' </summary>
+    Public Sub FilterGrid(ByVal Grid As DataGrid, ByVal View As DataView, ByVal Condition As String)
+        Dim Col As Integer = Grid.CurrentCell.ColumnNumber
+        Grid.DataSource = Nothing
+        View.RowFilter = Condition
+        Grid.DataSource = View
+        If View.Count > 0 Then Grid.CurrentCell = New DataGridCell(0, Col)
+    End Sub
+
+    ''' <summary>
     ''' Adds a node (Tag = its path) for every folder under Folder, with its own folders below it.
     ''' </summary>
     Public Sub AddFolders(ByVal Nodes As TreeNodeCollection, ByVal Folder As String)

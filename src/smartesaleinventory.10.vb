@@ -91,7 +91,7 @@ Partial Public Class smartesaleinventory
         If AddTo And FillerSeqSearch <> "" Then
             Condition = FillerSeqSearch & " AND " & Condition
         End If
-        l_DataView22.RowFilter = Condition
+        FilterGrid(DataGrid3, l_DataView22, Condition)
         FillerSeqSearch = Condition
         KeepHistory(RunDataDir & "\smartinventorytext13.txt", TextBox13.Text)
         ShowGridTitle()

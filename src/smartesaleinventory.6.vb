@@ -99,14 +99,13 @@ Partial Public Class smartesaleinventory
                 ' divides by zero in Double and does not throw.
                 FillerX = FormatNumber(wNetWeight / wGrossWeight, 2, TriState.True, TriState.True, TriState.True)
                 ' Left-pads with spaces so the numbers right-align, e.g. "1,234.50" (8 chars) gets
-                ' 2 spaces. A formatted value longer than 10 makes J negative and Substring
-                ' throws.
+                ' 2 spaces.
                 J = 10 - FillerZ.Length
-                TmpRow(1) = jks.Substring(0, J) + FillerZ
+                TmpRow(1) = jks.Substring(0, Math.Max(J, 0)) + FillerZ
                 J = 13 - FillerY.Length
-                TmpRow(3) = jks.Substring(0, J) + FillerY
+                TmpRow(3) = jks.Substring(0, Math.Max(J, 0)) + FillerY
                 J = 12 - FillerX.Length
-                TmpRow(2) = jks.Substring(0, J) + FillerX
+                TmpRow(2) = jks.Substring(0, Math.Max(J, 0)) + FillerX
                 m_DataSet4.Tables(0).Rows.Add(TmpRow)
                 wGrossWeight = 0
                 wNetWeight = 0
@@ -130,11 +129,11 @@ Partial Public Class smartesaleinventory
         FillerY = FormatNumber(wNetWeight, 2, TriState.True, TriState.True, TriState.True)
         FillerX = FormatNumber(wNetWeight / wGrossWeight, 2, TriState.True, TriState.True, TriState.True)
         J = 10 - FillerZ.Length
-        TmpRow(1) = jks.Substring(0, J) + FillerZ
+        TmpRow(1) = jks.Substring(0, Math.Max(J, 0)) + FillerZ
         J = 13 - FillerY.Length
-        TmpRow(3) = jks.Substring(0, J) + FillerY
+        TmpRow(3) = jks.Substring(0, Math.Max(J, 0)) + FillerY
         J = 12 - FillerX.Length
-        TmpRow(2) = jks.Substring(0, J) + FillerX
+        TmpRow(2) = jks.Substring(0, Math.Max(J, 0)) + FillerX
         m_DataSet4.Tables(0).Rows.Add(TmpRow)
         Dim currentcell As System.Drawing.Point
 

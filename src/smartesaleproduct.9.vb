@@ -57,7 +57,7 @@ Partial Public Class smartesaleproduct
     ''' the title.
     ''' </summary>
     Sub FilterTable(ByVal Condition As String)
-        TableView.RowFilter = Condition
+        FilterGrid(DataGrid3, TableView, Condition)
         FillerSeqSearch = Condition
         Me.Text = ProductDataName & ":1/" & TableView.Count
     End Sub

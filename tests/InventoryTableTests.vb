@@ -102,6 +102,43 @@ Public Class InventoryTableTests
     End Sub
 
     <Fact>
+    Sub AfterAFilterThatFindsNothingTheNextShowsItsRowsOnTheCursorColumn()
+        Dim f As Form = OpenView()
+        Field(f, "MenuItem23").PerformClick()
+        Cell(f, 0, 0)
+        Field(f, "TextBox13").Text = "O'Neil"
+        Field(f, "MenuItem27").PerformClick()
+        Field(f, "Button2").PerformClick()
+        Field(f, "MenuItem121").PerformClick()
+        Field(f, "TextBox13").Text = "Apple"
+        Field(f, "MenuItem6").PerformClick()
+        Assert.Equal("shop:1/5", f.Text)
+        Cell(f, 1, 3)
+        Field(f, "TextBox13").Text = "1"
+        Field(f, "MenuItem4").PerformClick()
+        Field(f, "TextBox13").Text = "B"
+        Field(f, "MenuItem4").PerformClick()
+        Assert.Equal({"B015", "B012"}, Shown(f, "条码"))
+        Cell(f, 1, 0)
+        Field(f, "MenuItem14").PerformClick()
+        Assert.Equal("盘点4/15", f.Text)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Sub TotalsShowATotalLongerThanItsPadWhole()
+        Dim f As Form = Open("", "inventory/big.dtb", CountRecord("Bolt", "pc", "2026/12/01", "B1", 100000000, 1, 1000000) & vbCrLf)
+        Field(f, "TextBox1").Text = "big"
+        Field(f, "MenuItem10").PerformClick()
+        Field(f, "MenuItem23").PerformClick()
+        Field(f, "MenuItem70").PerformClick()
+        Dim totals As DataView = Field(f, "DataGrid4").DataSource
+        Assert.Equal("1,000,000.00", totals(0)(1))
+        Assert.Equal("10,000.00", Trim(totals(0)(3)))
+        f.Close()
+    End Sub
+
+    <Fact>
     Sub TakingBackARowReturnsToThatRecordWhateverTheSort()
         Dim f As Form = OpenView()
         Field(f, "MenuItem23").PerformClick()

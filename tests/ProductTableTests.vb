@@ -101,6 +101,22 @@ Public Class ProductTableTests
     End Sub
 
     <Fact>
+    Sub AfterAFilterThatFindsNothingTheNextShowsItsRowsAndTakesOneBack()
+        Dim product As Form = OpenProducts()
+        Field(product, "MenuItem17").PerformClick()
+        Filter(product, 0, "Zebra", "MenuItem27")
+        Field(product, "Button2").PerformClick()
+        Field(product, "MenuItem121").PerformClick()
+        Field(product, "TextBox13").Text = "an"
+        Field(product, "MenuItem27").PerformClick()
+        Assert.Equal("product:1/2", product.Text)
+        Field(product, "DataGrid3").CurrentCell = New DataGridCell(1, 0)
+        Field(product, "MenuItem14").PerformClick()
+        Assert.Equal("盘点9/12", product.Text)
+        product.Close()
+    End Sub
+
+    <Fact>
     Sub MenuItem108WritesTheCheckedFormatsWithTheTableAsShown()
         Dim product As Form = OpenProducts()
         Field(product, "MenuItem17").PerformClick()
