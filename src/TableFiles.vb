@@ -1,6 +1,6 @@
 ''' <summary>
-''' The export files and the history lists that the table, export, mail and search panels of both
-''' windows share.
+''' The table filter, export files and history lists that the table, export, mail and search
+''' panels of both windows share.
 ''' </summary>
 Module TableFiles
 
