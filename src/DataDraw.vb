@@ -39,8 +39,9 @@ Public Class DataDraw
     ''' </summary>
     Public Sub New(ByVal thisnumber As Integer) '绘图
         ' 41 slots, 0 to 40. Fields 0 to 14 hold split record data; in layouts 6, 7/17 and 8 slots
-        ' 15 onward hold wrapped text lines. StrD is shared by all six rows, so a slot a row does
-        ' not refill still holds the value from an earlier row.
+        ' 15 onward hold wrapped text lines, and StrD grows when a long text needs more. StrD is
+        ' shared by all six rows, so a slot a row does not refill still holds the value from an
+        ' earlier row.
         Dim StrD(40) As String
         Dim g As Graphics = Graphics.FromImage(Bmp2) '大图片
         '-----------------------------------------------------
@@ -51,6 +52,7 @@ Public Class DataDraw
         Dim bmpColor As New Bitmap(240, 32) '新
         Dim f18 As New Font("Impact", 12, FontStyle.Regular)
         Dim f13 As New Font("Impact", 9, FontStyle.Regular)
+        f.Dispose()
         f = New Font("Impact", 9, FontStyle.Regular)
         Dim f9 As New Font("Impact", 8, FontStyle.Regular)
 
@@ -159,6 +161,7 @@ Public Class DataDraw
                     g.DrawString(StrD(7), f, brb, 224, RowMax * Row + 13) '文字 
                     picpick = New Bitmap(IO.Path.Combine(RunDataDir, "contracts.bmp"))
                     g.DrawImage(picpick, 96, RowMax * Row + 10) '图片
+                    picpick.Dispose()
 
                     brb = New SolidBrush(Color.Orange)
                     g.DrawString(StrD(4), f, brb, 0, RowMax * Row + 13) '文字
@@ -271,6 +274,7 @@ Public Class DataDraw
                     g.DrawString(StrD(7), f, brb, 224, RowMax * Row + 13) '文字 
                     picpick = New Bitmap(IO.Path.Combine(RunDataDir, "contracts.bmp"))
                     g.DrawImage(picpick, 96, RowMax * Row + 10) '图片
+                    picpick.Dispose()
                     brb = New SolidBrush(Color.DarkOrange)
                     g.DrawString(StrD(4), f, brb, 0, RowMax * Row + 13) '文字
 
@@ -364,6 +368,7 @@ Public Class DataDraw
                     brb = New SolidBrush(Color.DarkRed)
                     picpick = New Bitmap(IO.Path.Combine(RunDataDir, "productbmp.bmp"))
                     g.DrawImage(picpick, 50, RowMax * Row + 12) '图片
+                    picpick.Dispose()
                     g.DrawString(StrD(2), f, brb, 0, RowMax * Row + 13) '文字
 
                     brb = New SolidBrush(Color.DarkGreen)
@@ -431,17 +436,20 @@ Public Class DataDraw
                     End If
                     picpick = New Bitmap(IO.Path.Combine(RunDataDir, "phrasebmp.bmp"))
                     g.DrawImage(picpick, 198, RowMax * Row + 12) '图片
+                    picpick.Dispose()
 
                     brb = New SolidBrush(Color.DarkBlue)
                     NR = "" : SpcLen = ""
                     NRLen = 0 : LNI = 0 : LNJ = 0
                     ' Line breaks become spaces so that wrapping sees one line of text.
                     sa = Trim(StrD(1)) : sa = sa.Replace(vbCrLf, " ") : sa = Trim(sa)
-                    ' Clears the wrapped-line slots left over from the previous row. Text that
-                    ' wraps past slot 40 would run past the end of StrD.
+                    ' Clears the wrapped-line slots left over from the previous row. Each wrapped
+                    ' line holds at least one character, so StrD grows to slot 15 + the text's
+                    ' length for a text that wraps past slot 40.
                     For j = 15 To 30
                         StrD(j) = ""
                     Next
+                    ReDim Preserve StrD(Math.Max(40, 15 + sa.Length))
                     LNI = 0 : SpcLen = "" : OK = 0
                     ' First pass: if any word followed by a space is wider than 180 px, OK = 1 and
                     ' the text is wrapped by character instead of by word. The final word, which
@@ -597,9 +605,11 @@ Public Class DataDraw
                         Case "0" '提早完成
                             picpick = New Bitmap(IO.Path.Combine(RunDataDir, "completed.bmp"))
                             g.DrawImage(picpick, 224 - 29, RowMax * Row + 3) '图片
+                            picpick.Dispose()
                         Case "1" '0%
                             picpick = New Bitmap(IO.Path.Combine(RunDataDir, "nostart.bmp"))
                             g.DrawImage(picpick, 224 - 29, RowMax * Row + 3) '图片 
+                            picpick.Dispose()
                         Case "2" '25%
                             brb = New SolidBrush(Color.LightGray)
                             ' Gray box 18 x 21 from y + 2. The orange bar grows upward and always
@@ -634,15 +644,19 @@ Public Class DataDraw
                         Case "6" '已保存
                             picpick = New Bitmap(IO.Path.Combine(RunDataDir, "waiting.bmp"))
                             g.DrawImage(picpick, 224 - 29, RowMax * Row + 3) '图片 
+                            picpick.Dispose()
                         Case "7" 'planning
                             picpick = New Bitmap(IO.Path.Combine(RunDataDir, "planning.bmp"))
                             g.DrawImage(picpick, 224 - 29, RowMax * Row + 3) '图片 
+                            picpick.Dispose()
                         Case "8" 'consulting
                             picpick = New Bitmap(IO.Path.Combine(RunDataDir, "consulting.bmp"))
                             g.DrawImage(picpick, 224 - 29, RowMax * Row + 3) '图片
+                            picpick.Dispose()
                         Case "9" 'delay
                             picpick = New Bitmap(IO.Path.Combine(RunDataDir, "delay.bmp"))
                             g.DrawImage(picpick, 224 - 29, RowMax * Row + 3) '图片 
+                            picpick.Dispose()
                     End Select
                     brb = New SolidBrush(Color.DarkBlue)
                     g.DrawString(sa, f, brb, 0, RowMax * Row + 0) '文字 
@@ -656,6 +670,7 @@ Public Class DataDraw
                     For j = 15 To 30
                         StrD(j) = ""
                     Next
+                    ReDim Preserve StrD(Math.Max(40, 15 + sa.Length))
                     LNI = 0 : SpcLen = "" : OK = 0
                     Do
                         LNJ = sa.IndexOf(" ", LNI)    '查找分隔符 
@@ -783,6 +798,7 @@ Public Class DataDraw
                     End If
                     picpick = New Bitmap(IO.Path.Combine(RunDataDir, "smsbmp.bmp"))
                     g.DrawImage(picpick, 224 - 29, RowMax * Row + 3) '图片
+                    picpick.Dispose()
 
                     brb = New SolidBrush(Color.DarkBlue)
                     g.DrawString(sa, f, brb, 0, RowMax * Row + 0) '文字 
@@ -795,6 +811,7 @@ Public Class DataDraw
                     For j = 15 To 30
                         StrD(j) = ""
                     Next
+                    ReDim Preserve StrD(Math.Max(40, 15 + sa.Length))
                     LNI = 0 : SpcLen = "" : OK = 0
                     Do
                         LNJ = sa.IndexOf(" ", LNI)    '查找分隔符 
@@ -935,6 +952,7 @@ Public Class DataDraw
                     Next
                     picpick = New Bitmap(IO.Path.Combine(RunDataDir, "productbmp.bmp"))
                     g.DrawImage(picpick, 50, RowMax * Row + 10) '图片
+                    picpick.Dispose()
                     g.DrawString(NR, f, brb, 0, RowMax * Row + 0) '文字 
                     brb = New SolidBrush(Color.DarkRed)
                     g.DrawString(StrD(2), f, brb, 0, RowMax * Row + 13) '文字 
@@ -988,6 +1006,8 @@ Public Class DataDraw
         ' f is the field font created in this constructor. After this it is disposed and must not
         ' be used by other members of the instance.
         f.Dispose()
+        bmppick.Dispose()
+        bmpColor.Dispose()
         g.Dispose()
     End Sub
 

@@ -37,6 +37,7 @@ Public Class DataDrawinventory
 			Dim bchanmodel = New Bitmap(240, 32)
 			Dim f1 = New Font("Impact", 12, FontStyle.Regular)
 			Dim f2 = New Font("Impact", 9, FontStyle.Regular)
+			f.Dispose()
 			f = New Font("Impact", 9, FontStyle.Regular)
 			Dim f4 = New Font("Impact", 12, FontStyle.Regular)
 
@@ -173,6 +174,8 @@ Public Class DataDrawinventory
 			number = thisnumber
 			' This disposes the instance font field, and draw does not use it.
 			f.Dispose()
+			bmp0.Dispose()
+			bchanmodel.Dispose()
 			g.Dispose()
 
 		Catch ex As Exception

@@ -28,6 +28,7 @@ Public Class DataDrawinventory1
 		bmp0 = New Bitmap(IO.Path.Combine(RunDataDir, "Selectedbmp.bmp"))
 		Dim f1 = New Font("Impact", 12, FontStyle.Regular)
 		Dim f2 = New Font("Impact", 9, FontStyle.Regular)
+		f.Dispose()
 		f = New Font("Impact", 9, FontStyle.Regular)
 		Dim f3 = New Font("Impact", 8, FontStyle.Regular)
 		Dim uprec = New Pen(Color.Black)
@@ -116,6 +117,7 @@ Public Class DataDrawinventory1
 		g.DrawLine(uprec, 0, 0, 0, j * i)
 		number = thisnumber
 		f.Dispose()
+		bmp0.Dispose()
 		g.Dispose()
 	End Sub
 

@@ -28,7 +28,7 @@ Public NotInheritable Class MarshalPda
         End Function 'LocalFree 
 
         <DllImport("coredll.dll", EntryPoint:="LocalReAlloc", SetLastError:=True)> _
-        Public Shared Function LocalReAlloc(ByVal hMem As IntPtr, ByVal uBytes As Long, ByVal fuFlags As Long) As IntPtr
+        Public Shared Function LocalReAlloc(ByVal hMem As IntPtr, ByVal uBytes As Integer, ByVal fuFlags As Integer) As IntPtr
         End Function 'LocalReAlloc 
 
     End Class 'WinApi 
@@ -110,8 +110,8 @@ Public NotInheritable Class MarshalPda
 		If s = 0 Then
 			Return IntPtr.Zero
 		End If
-		' An Integer's size is 4, so 10 zero-filled bytes are allocated. Zero input returns
-		' IntPtr.Zero.
+		' An Integer's size is 4, so 10 zero-filled bytes are allocated and the value is written
+		' into the first 4. Zero input returns IntPtr.Zero.
 		Dim qs = Marshal.SizeOf(s)
 		Dim unilen As Integer = CInt(qs)
 		Dim uniblen As Integer = 2 * (1 + unilen)
@@ -121,6 +121,7 @@ Public NotInheritable Class MarshalPda
 		If hsz = IntPtr.Zero Then
 			Throw New OutOfMemoryException()
 		End If
+		Marshal.WriteInt32(hsz, s)
 		Return hsz
 	End Function 'IntToHLocalUni 
 End Class 'MarshalPda 

@@ -310,6 +310,7 @@ Public Class Smartesalecalander
         DataDrawNoA1.setLocation(0)
         Dim myGraphics1 As Graphics = Graphics.FromImage(Bmp1)
         DataDrawNoA1.draw(myGraphics1)
+        myGraphics1.Dispose()
         PictureBox5.Image = Bmp1
 
         ' Label8 shows how many characters the notes have; 320 is the limit checked on export.
@@ -331,6 +332,7 @@ Public Class Smartesalecalander
     ''' </summary>
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Tan1 = 1
+        Lview1 = 0
         Dim Pt1 As Point
         Pt1.X = 0
         Pt1.Y = 0
@@ -377,6 +379,7 @@ Public Class Smartesalecalander
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Tan1 = 13
+        Lview1 = 0
         Dim Pt2 As Point
         Pt2.X = 0
         Pt2.Y = 0

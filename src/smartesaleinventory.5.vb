@@ -256,8 +256,10 @@ Partial Public Class smartesaleinventory
             ButtomRecord = Fix(DataLong / 100)
             ' With DataSeqNo 900 this also gives 10, the number of the last record counted from 1.
             ButtomRecord6 = Fix(DataSeqNo / 100) + 1
+            If Bmp2 IsNot Nothing Then Bmp2.Dispose()
             Bmp2 = Nothing
-            ' The chart bitmap is created again at 480 by 276 each time a file is opened.
+            ' The chart bitmap is created again at 480 by 276 each time a file is opened; the
+            ' page shown in PictureBox3 is a copy, so the old one is released first.
             Bmp2 = New Bitmap(480, 276)
             UpButtom = 0
             Count = 0
@@ -339,6 +341,7 @@ Partial Public Class smartesaleinventory
         TextBox10.Text = "1"
         Label19.Text = ""
         If TextBox1.Text = "" Then
+            ShowWaitCursor1()
             MsgBox("无法打开文件.", CType(0, Short), "提示")
             Exit Sub
         End If
@@ -585,6 +588,7 @@ Partial Public Class smartesaleinventory
         drawFont = New System.Drawing.Font("Arial", 10, System.Drawing.FontStyle.Regular)
         ListView3.Font = drawFont
         ListView3.Items.Clear()
+        ListView3.Columns.Clear()
         ListView3.FullRowSelect = True
         TextBox1.Text = ""
         ListView3.Columns.Add(New ColHeader("文件", CType(300, Integer), HorizontalAlignment.Left, True))
@@ -613,6 +617,7 @@ Partial Public Class smartesaleinventory
         drawFont = New System.Drawing.Font("Arial", 10, System.Drawing.FontStyle.Regular)
         ListView3.Font = drawFont
         ListView3.Items.Clear()
+        ListView3.Columns.Clear()
         ListView3.FullRowSelect = True
         ListView3.Columns.Add(New ColHeader("文件", CType(300, Integer), HorizontalAlignment.Left, True))
         Dim f As System.IO.FileInfo
@@ -650,6 +655,7 @@ Partial Public Class smartesaleinventory
         drawFont = New System.Drawing.Font("Arial", 10, System.Drawing.FontStyle.Regular)
         ListView3.Font = drawFont
         ListView3.Items.Clear()
+        ListView3.Columns.Clear()
         ListView3.FullRowSelect = True
         ListView3.Columns.Add(New ColHeader("文件", CType(300, Integer), HorizontalAlignment.Left, True))
         Dim f As System.IO.FileInfo

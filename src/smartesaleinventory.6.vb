@@ -113,28 +113,29 @@ Partial Public Class smartesaleinventory
                 StN2 = DataGrid3.Item(I, 1)
                 StN4 = DataGrid3.Item(I, 3)
             End If
-            ' Column 6 sums into the amount and column 4 into the quantity. A blank or non-numeric
-            ' cell makes CDbl throw.
-            wNetWeight += CDbl(Trim(DataGrid3.Item(I, 6)))
-            wGrossWeight += CDbl(Trim(DataGrid3.Item(I, 4)))
+            ' Column 6 sums into the amount and column 4 into the quantity. A cell emptied in the
+            ' table adds nothing; a non-numeric one makes CDbl throw.
+            If Trim(DataGrid3.Item(I, 6) & "") <> "" Then wNetWeight += CDbl(Trim(DataGrid3.Item(I, 6)))
+            If Trim(DataGrid3.Item(I, 4) & "") <> "" Then wGrossWeight += CDbl(Trim(DataGrid3.Item(I, 4)))
 
         Next I
-        ' Writes the last group, which the loop never closes. With an empty view this still adds
-        ' one row with zero sums.
-        TmpRow = m_DataSet4.Tables(0).NewRow
-        TmpRow(0) = StN1
-        TmpRow(4) = StN2
-        TmpRow(5) = StN4
-        FillerZ = FormatNumber(wGrossWeight, 2, TriState.True, TriState.True, TriState.True)
-        FillerY = FormatNumber(wNetWeight, 2, TriState.True, TriState.True, TriState.True)
-        FillerX = FormatNumber(wNetWeight / wGrossWeight, 2, TriState.True, TriState.True, TriState.True)
-        J = 10 - FillerZ.Length
-        TmpRow(1) = jks.Substring(0, Math.Max(J, 0)) + FillerZ
-        J = 13 - FillerY.Length
-        TmpRow(3) = jks.Substring(0, Math.Max(J, 0)) + FillerY
-        J = 12 - FillerX.Length
-        TmpRow(2) = jks.Substring(0, Math.Max(J, 0)) + FillerX
-        m_DataSet4.Tables(0).Rows.Add(TmpRow)
+        ' Writes the last group, which the loop never closes; an empty view has none.
+        If l_DataView22.Count > 0 Then
+            TmpRow = m_DataSet4.Tables(0).NewRow
+            TmpRow(0) = StN1
+            TmpRow(4) = StN2
+            TmpRow(5) = StN4
+            FillerZ = FormatNumber(wGrossWeight, 2, TriState.True, TriState.True, TriState.True)
+            FillerY = FormatNumber(wNetWeight, 2, TriState.True, TriState.True, TriState.True)
+            FillerX = FormatNumber(wNetWeight / wGrossWeight, 2, TriState.True, TriState.True, TriState.True)
+            J = 10 - FillerZ.Length
+            TmpRow(1) = jks.Substring(0, Math.Max(J, 0)) + FillerZ
+            J = 13 - FillerY.Length
+            TmpRow(3) = jks.Substring(0, Math.Max(J, 0)) + FillerY
+            J = 12 - FillerX.Length
+            TmpRow(2) = jks.Substring(0, Math.Max(J, 0)) + FillerX
+            m_DataSet4.Tables(0).Rows.Add(TmpRow)
+        End If
         Dim currentcell As System.Drawing.Point
 
         currentcell.X = 0
@@ -146,7 +147,7 @@ Partial Public Class smartesaleinventory
         m_dataview22 = New DataView(m_DataSet4.Tables(0))
 
         Dim myFont As System.Drawing.Font
-        myFont = New System.Drawing.Font("Arail", 10, System.Drawing.FontStyle.Regular)
+        myFont = New System.Drawing.Font("Arial", 10, System.Drawing.FontStyle.Regular)
         DataGrid4.Font = myFont
         DataGrid4.Visible = True
         DataGrid4.DataSource = Nothing

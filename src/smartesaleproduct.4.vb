@@ -176,6 +176,7 @@ Partial Public Class smartesaleproduct
             DataDrawNoA1.setLocation(0)
             Dim g As Graphics = Graphics.FromImage(Bmp1)
             DataDrawNoA1.draw(g)
+            g.Dispose()
 
             Me.PictureBox5.Image = Bmp1
 

@@ -135,6 +135,14 @@ Public Class InventoryTableTests
         Dim totals As DataView = Field(f, "DataGrid4").DataSource
         Assert.Equal("1,000,000.00", totals(0)(1))
         Assert.Equal("10,000.00", Trim(totals(0)(3)))
+
+        ' Quantity and amount emptied in the table add nothing.
+        Field(f, "MenuItem69").PerformClick()
+        Field(f, "DataGrid3")(0, 4) = ""
+        Field(f, "DataGrid3")(0, 6) = DBNull.Value
+        Field(f, "MenuItem70").PerformClick()
+        totals = Field(f, "DataGrid4").DataSource
+        Assert.Equal({"0.00", "0.00"}, {Trim(totals(0)(1)), Trim(totals(0)(3))})
         f.Close()
     End Sub
 

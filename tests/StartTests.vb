@@ -89,7 +89,18 @@ Public Class StartTests
 
     <Fact>
     Sub CalendarExportWritesTheRecordAndRefusesLongNotes()
-        Dim calendar As Form = Open("calendar")
+        Dim calendar As Form = Open("calendar", "smartSalescalandertext1.txt", "Office" & vbCrLf & "Hall" & vbCrLf & "Depot" & vbCrLf)
+        ' A row chosen in the longer place list is not looked for in the shorter subject list.
+        Field(calendar, "Button2").PerformClick()
+        Dim places As ListView = Field(calendar, "ListView1")
+        places.Items(2).Focused = True
+        places.Items(2).Selected = True
+        Field(calendar, "MenuItem4").PerformClick()
+        Assert.Equal("Depot", Field(calendar, "TextBox1").Text)
+        Field(calendar, "Button1").PerformClick()
+        Field(calendar, "MenuItem4").PerformClick()
+        Assert.Equal("Other subject", Field(calendar, "TextBox13").Text)
+
         Dim written As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PdaWriteContact.txt")
         File.Delete(written)
         Field(calendar, "TextBox15").Text = New String("n"c, 321)
@@ -129,5 +140,25 @@ Public Class StartTests
         Assert.Equal("abc", Runtime.InteropServices.Marshal.PtrToStringUni(grown))
         MarshalPda.FreeHLocal(grown)
         Assert.Equal(IntPtr.Zero, MarshalPda.StringToHLocalUni(Nothing))
+        Dim number As IntPtr = MarshalPda.IntToHLocalUni(1234)
+        Assert.Equal(1234, Runtime.InteropServices.Marshal.ReadInt32(number))
+        MarshalPda.FreeHLocal(number)
+    End Sub
+
+    ''' <summary>A phrase or note body that wraps into more lines than StrD's 41 slots still draws, by word and by character.</summary>
+    <Fact>
+    Sub LongTextsWrapInThePhraseAndNoteLayouts()
+        Open("product").Close()
+        Bmp2 = New Drawing.Bitmap(480, 276)
+        For Each text As String In {String.Join(" ", Enumerable.Repeat("word", 300)), New String("x"c, 1500)}
+            For Each layout As Short In {6, 7, 8}
+                EClo5 = layout
+                For i As Integer = 20 To 25
+                    DisPlayNo(i) = ""
+                Next
+                DisPlayNo(20) = If(layout = 6, "B~" & text & "~~~", "B~200808140935~Subject~Place~0~" & text & "~~~")
+                Assert.Equal(20, New DataDraw(20).number)
+            Next
+        Next
     End Sub
 End Class

@@ -18,7 +18,7 @@ void *LocalFree(void *mem)
     return NULL;
 }
 
-void *LocalReAlloc(void *mem, int64_t bytes, int64_t flags)
+void *LocalReAlloc(void *mem, int32_t bytes, int32_t flags)
 {
     (void)flags;
     return realloc(mem, (size_t)bytes);
