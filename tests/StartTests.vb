@@ -150,12 +150,12 @@ Public Class StartTests
     Sub LongTextsWrapInThePhraseAndNoteLayouts()
         Open("product").Close()
         Bmp2 = New Drawing.Bitmap(480, 276)
+        For i As Integer = 21 To 25
+            DisPlayNo(i) = ""
+        Next
         For Each text As String In {String.Join(" ", Enumerable.Repeat("word", 300)), New String("x"c, 1500)}
             For Each layout As Short In {6, 7, 8}
                 EClo5 = layout
-                For i As Integer = 20 To 25
-                    DisPlayNo(i) = ""
-                Next
                 DisPlayNo(20) = If(layout = 6, "B~" & text & "~~~", "B~200808140935~Subject~Place~0~" & text & "~~~")
                 Assert.Equal(20, New DataDraw(20).number)
             Next
