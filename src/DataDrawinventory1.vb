@@ -37,8 +37,8 @@ Public Class DataDrawinventory1
 		Dim uprec1 = New Pen(Color.Red)
 		backbrush = New SolidBrush(Color.Black)
 
-		g.FillRectangle(New SolidBrush(Color.White), CInt(0), _
-		  CInt(0), CInt(WideNO), CInt(SubWideNO))
+		g.FillRectangle(New SolidBrush(Color.White), 0, _
+		  0, WideNO, SubWideNO)
 
 		Dim i, j, k As Short
 

@@ -112,8 +112,7 @@ Public NotInheritable Class MarshalPda
 		End If
 		' An Integer's size is 4, so 10 zero-filled bytes are allocated and the value is written
 		' into the first 4. Zero input returns IntPtr.Zero.
-		Dim qs = Marshal.SizeOf(s)
-		Dim unilen As Integer = CInt(qs)
+		Dim unilen As Integer = Marshal.SizeOf(s)
 		Dim uniblen As Integer = 2 * (1 + unilen)
 		'+1 for extra 0 terminator 
 		Dim hsz As IntPtr = AllocHLocal(uniblen)

@@ -171,7 +171,7 @@ Public Class Smartesalecalander
         Dim tp As String
         Dim tk As Integer = 0
         While sr1.Peek <> -1
-            tp = sr1.ReadLine().ToString()
+            tp = sr1.ReadLine()
             Select Case tk
                 Case 0
                     ComboBox1.Text = ComboBox1.Items(tp)
@@ -236,11 +236,11 @@ Public Class Smartesalecalander
                                     ' The hour is set before the minute. Each change handler
                                     ' overwrites the matching end box, so the explicit end values
                                     ' must come afterwards.
-                                    ComboBox1.SelectedIndex = CInt(ClipBoardStr.Substring(indexS, i - indexS).ToString.Substring(0, 2))
-                                    ComboBox2.SelectedIndex = CInt(ClipBoardStr.Substring(indexS, i - indexS).ToString.Substring(3, 2))
+                                    ComboBox1.SelectedIndex = CInt(ClipBoardStr.Substring(indexS, i - indexS).Substring(0, 2))
+                                    ComboBox2.SelectedIndex = CInt(ClipBoardStr.Substring(indexS, i - indexS).Substring(3, 2))
                                 Case 3
-                                    ComboBox4.SelectedIndex = CInt(ClipBoardStr.Substring(indexS, i - indexS).ToString.Substring(0, 2))
-                                    ComboBox3.SelectedIndex = CInt(ClipBoardStr.Substring(indexS, i - indexS).ToString.Substring(3, 2))
+                                    ComboBox4.SelectedIndex = CInt(ClipBoardStr.Substring(indexS, i - indexS).Substring(0, 2))
+                                    ComboBox3.SelectedIndex = CInt(ClipBoardStr.Substring(indexS, i - indexS).Substring(3, 2))
                             End Select
 
                         End If
@@ -358,7 +358,7 @@ Public Class Smartesalecalander
         Dim dArray() As String
 
         While sr1.Peek <> -1
-            tp = sr1.ReadLine().ToString()
+            tp = sr1.ReadLine()
             ReDim dArray(0)
             dArray(0) = tp
             sArray = dArray
@@ -405,7 +405,7 @@ Public Class Smartesalecalander
         Dim dArray() As String
 
         While sr1.Peek <> -1
-            tp = sr1.ReadLine().ToString()
+            tp = sr1.ReadLine()
             ReDim dArray(0)
             dArray(0) = tp
             sArray = dArray
@@ -428,12 +428,12 @@ Public Class Smartesalecalander
         If TextBox15.Text.Length > 320 Then
             Dim msgInfo1 As String
             msgInfo1 = "320个词元限制."
-            MsgBox(msgInfo1, 0, "提示")
+            MsgBox(msgInfo1, MsgBoxStyle.OKOnly, "提示")
             Exit Sub
         End If
 
         Try
-            Dim ChaDay As Date = CDate(m_picker.Value)
+            Dim ChaDay As Date = m_picker.Value
             Dim DayStr As Date
 
             Dim Chr1 As Integer = 0
@@ -448,7 +448,7 @@ Public Class Smartesalecalander
             If Chr1 = 0 Then
                 Dim msg1 As String
                 msg1 = "程序未发现.(PdaWriteContact.exe)"
-                MsgBox(msg1, 0, "提示")
+                MsgBox(msg1, MsgBoxStyle.OKOnly, "提示")
                 Exit Sub
             End If
             OpenTextDir1 = RunDataDir & "\SmartSalescalanderscreen.txt"
@@ -482,7 +482,7 @@ Public Class Smartesalecalander
             Dim sr1 As New System.IO.StreamReader(OpenTextDir1, System.Text.Encoding.Default)
             Dim tp As String
             While sr1.Peek <> -1
-                tp = sr1.ReadLine().ToString()
+                tp = sr1.ReadLine()
                 ' Lines are joined with "##" and split again on it, so an entry that itself
                 ' contains "##" comes back as separate entries.
                 stexts = stexts & tp & "##"
@@ -523,7 +523,7 @@ Public Class Smartesalecalander
             Dim tp1 As String
             stexts = ""
             While sr2.Peek <> -1
-                tp1 = sr2.ReadLine().ToString()
+                tp1 = sr2.ReadLine()
                 stexts = stexts & tp1 & "##"
             End While
             sr2.Close()
@@ -570,7 +570,7 @@ Public Class Smartesalecalander
                 DayStrMinute2 = ComboBox3.Text
                 Dim mm As Integer
                 Dim nn As Integer
-                Dim ff As Date = CDate(DayStr)
+                Dim ff As Date = DayStr
                 ' Times are counted in minutes from midnight. An end earlier than the start is
                 ' taken as the next day. For example, 22:30 (1350) to 01:15 (75) becomes 1515,
                 ' giving 165 minutes and an end date one day later. Equal times give 0 minutes on
@@ -579,7 +579,7 @@ Public Class Smartesalecalander
                 nn = DayStrHour2 * 60 + DayStrMinute2
                 If mm > nn Then
                     nn = nn + 24 * 60
-                    ff = DateAdd(DateInterval.Day, 1, CType(DayStr, Date))
+                    ff = DateAdd(DateInterval.Day, 1, DayStr)
 
                 End If
                 Dim EachInfo As String
@@ -592,12 +592,12 @@ Public Class Smartesalecalander
                 EachInfo = "~" & TextBox1.Text & "~"
                 ' Only the notes are trimmed; place and subject are passed exactly as typed.
                 EachInfo = EachInfo & Trim(TextBox15.Text) & "~"
-                EachInfo = EachInfo & CDate(DayStr).Year & "~"
-                EachInfo = EachInfo & CDate(DayStr).Month & "~"
-                EachInfo = EachInfo & CDate(DayStr).Day & "~"
+                EachInfo = EachInfo & DayStr.Year & "~"
+                EachInfo = EachInfo & DayStr.Month & "~"
+                EachInfo = EachInfo & DayStr.Day & "~"
                 Dim WeekDayNo As Integer
                 ' The weekday number depends on the device's first-day-of-week setting.
-                WeekDayNo = Weekday(CDate(DayStr), FirstDayOfWeek.System)
+                WeekDayNo = Weekday(DayStr, FirstDayOfWeek.System)
                 EachInfo = EachInfo & WeekDayNo & "~"
                 EachInfo = EachInfo & DayStrHour1 & "~"
                 EachInfo = EachInfo & DayStrMinute1 & "~"
@@ -629,7 +629,7 @@ Public Class Smartesalecalander
                 EachInfo = EachInfo & ff.Year & "~"
                 EachInfo = EachInfo & ff.Month & "~"
                 EachInfo = EachInfo & ff.Day & "~"
-                WeekDayNo = Weekday(CDate(ff), FirstDayOfWeek.System)
+                WeekDayNo = Weekday(ff, FirstDayOfWeek.System)
                 EachInfo = EachInfo & WeekDayNo & "~"
                 EachInfo = EachInfo & DayStrHour2 & "~"
                 EachInfo = EachInfo & DayStrMinute2 & "~"

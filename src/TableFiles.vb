@@ -12,7 +12,7 @@ Module TableFiles
     ''' </summary>
     Public Function WriteTable(ByVal View As DataView, ByVal Folder As String, ByVal FileName As String, ByVal Txt As Boolean, ByVal Csv As Boolean, ByVal Xml As Boolean, ByVal Header As Boolean) As List(Of String)
         If Trim(FileName) = "" Then
-            MsgBox("文件名是空白.", CType(0, Short), "提示")
+            MsgBox("文件名是空白.", MsgBoxStyle.OKOnly, "提示")
             Return Nothing
         End If
         Dim Written As New List(Of String)

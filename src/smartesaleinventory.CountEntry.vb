@@ -13,7 +13,7 @@ Partial Public Class smartesaleinventory
         Label17.Text = ""
         If Quantity = "" Then
             Label19.Text = "没有保存."
-            MsgBox("请输入盘点数量.", CType(0, Short), "提示")
+            MsgBox("请输入盘点数量.", MsgBoxStyle.OKOnly, "提示")
             Exit Sub
         End If
         ' Quantity, price and amount are whole hundredths of at most 10 digits.
@@ -44,9 +44,9 @@ Partial Public Class smartesaleinventory
             If MenuItem46.Checked = True Then
                 Label19.Text = "没有保存."
                 If InCode = 44 Then
-                    MsgBox("产品文件内没有此条码.", CType(0, Short), "提示")
+                    MsgBox("产品文件内没有此条码.", MsgBoxStyle.OKOnly, "提示")
                 Else
-                    MsgBox("产品文件内没有此名称.", CType(0, Short), "提示")
+                    MsgBox("产品文件内没有此名称.", MsgBoxStyle.OKOnly, "提示")
                 End If
                 Exit Sub
             End If
@@ -69,7 +69,7 @@ Partial Public Class smartesaleinventory
         Dim Amount As Double = Math.Round(CDbl(Quantity100) * Price / 100)
         If Amount > 9999999999.0 Then
             Label19.Text = "没有保存."
-            MsgBox("盘点金额(10个词元限制)", CType(0, Short), "提示")
+            MsgBox("盘点金额(10个词元限制)", MsgBoxStyle.OKOnly, "提示")
             Exit Sub
         End If
 
@@ -86,14 +86,14 @@ Partial Public Class smartesaleinventory
                 Count1 = Count1 + 100
             End While
             If Twice = True Then
-                If MsgBox("已经盘点过,确定再保存吗?", MsgBoxStyle.YesNo, "提示") = 7 Then
+                If MsgBox("已经盘点过,确定再保存吗?", MsgBoxStyle.YesNo, "提示") = MsgBoxResult.No Then
                     Label19.Text = "没有保存."
                     Exit Sub
                 End If
             End If
         End If
         If MenuItem41.Checked = True Then
-            If MsgBox("确定保存吗?", MsgBoxStyle.YesNo, "提示") = 7 Then
+            If MsgBox("确定保存吗?", MsgBoxStyle.YesNo, "提示") = MsgBoxResult.No Then
                 Label19.Text = "没有保存."
                 Exit Sub
             End If
@@ -207,7 +207,7 @@ Partial Public Class smartesaleinventory
         Dim textdata As String
         Dim digitox As String
         Dim newtextdata As String = ""
-        textdata = CType(ScreenBuff.ToString, String)
+        textdata = ScreenBuff.ToString
         For contador = 0 To textdata.Length - 1
             digitox = textdata.Substring(contador, 1)
             If Asc(digitox) >= 32 And Asc(digitox) < 128 Then

@@ -71,7 +71,7 @@ Partial Public Class smartesaleinventory
             Dim chFile1 As New System.IO.StreamReader(OpenTextDir1, System.Text.Encoding.Default)
             Dim Count1 As Integer = 0
             While chFile1.Peek <> -1
-                Filler = chFile1.ReadLine().ToString()
+                Filler = chFile1.ReadLine()
                 Select Case Count1
                     Case 0
                         TextBox1.Text = Filler
@@ -165,7 +165,7 @@ Partial Public Class smartesaleinventory
             ListView3.Font = drawFont
             ListView3.Items.Clear()
             ListView3.FullRowSelect = True
-            ListView3.Columns.Add(New ColHeader("文件", CType(300, Integer), HorizontalAlignment.Left, True))
+            ListView3.Columns.Add(New ColHeader("文件", 300, HorizontalAlignment.Left, True))
             Dim f As System.IO.FileInfo
             ' Names are listed with their .dtb extension, while TextBox1 is expected to hold the
             ' name without it, since .dtb is appended whenever a file is opened.
@@ -174,7 +174,7 @@ Partial Public Class smartesaleinventory
                 Dim itm As String()
                 Dim Count2 As Integer = 1
                 ReDim itm(Count2 - 1)
-                itm(0) = f.Name.ToString()
+                itm(0) = f.Name
 
                 ListView3.Items.Add(New ListViewItem(itm))
 
@@ -190,7 +190,7 @@ Partial Public Class smartesaleinventory
             ShowWaitCursor1()
         Catch ex As Exception
             ShowWaitCursor1()
-            MsgBox("无法运行本程序." & ex.ToString, CType(0, Short), "提示")
+            MsgBox("无法运行本程序." & ex.ToString, MsgBoxStyle.OKOnly, "提示")
         End Try
     End Sub
 
@@ -210,7 +210,7 @@ Partial Public Class smartesaleinventory
             chFile.Close()
             If FillerSt3 Is Nothing Then
                 ShowWaitCursor1()
-                MsgBox("无法打开文件.", CType(0, Short), "提示")
+                MsgBox("无法打开文件.", MsgBoxStyle.OKOnly, "提示")
                 Exit Sub
             End If
             If FillerSt3.Length >= 100 Then
@@ -231,7 +231,7 @@ Partial Public Class smartesaleinventory
 
         If FillerSt3 = "" Then
             ShowWaitCursor1()
-            MsgBox("无法打开文件或者数据是空白.", CType(0, Short), "提示")
+            MsgBox("无法打开文件或者数据是空白.", MsgBoxStyle.OKOnly, "提示")
             Exit Sub
         Else
             ToolBar1.Buttons(0).Visible = True
@@ -248,7 +248,7 @@ Partial Public Class smartesaleinventory
             ' still opened.
             If DataLong > 500000 Then
                 ShowWaitCursor1()
-                MsgBox("超过5000笔数据,请打开新的数据文件.", CType(0, Short), "提示")
+                MsgBox("超过5000笔数据,请打开新的数据文件.", MsgBoxStyle.OKOnly, "提示")
             End If
             ShowWaitCursor()
             SumTotals()
@@ -342,14 +342,14 @@ Partial Public Class smartesaleinventory
         Label19.Text = ""
         If TextBox1.Text = "" Then
             ShowWaitCursor1()
-            MsgBox("无法打开文件.", CType(0, Short), "提示")
+            MsgBox("无法打开文件.", MsgBoxStyle.OKOnly, "提示")
             Exit Sub
         End If
         OpenTextDir1 = RunDataDirXML & "\" & ProductDataName & ".dtb"
         GotNo1 = 0
         If System.IO.File.Exists(OpenTextDir1) = False Then
             ShowWaitCursor1()
-            MsgBox("产品文件无法打开.", CType(0, Short), "提示")
+            MsgBox("产品文件无法打开.", MsgBoxStyle.OKOnly, "提示")
             Exit Sub
         End If
         ' Tab7 and Tab71 tell which screen last loaded FillerS33. The product file is read again
@@ -366,7 +366,7 @@ Partial Public Class smartesaleinventory
             Tab71 = 0
             If FillerS33 Is Nothing Then
                 ShowWaitCursor1()
-                MsgBox("产品文件无法打开.", CType(0, Short), "提示")
+                MsgBox("产品文件无法打开.", MsgBoxStyle.OKOnly, "提示")
                 Exit Sub
             End If
             If FillerS33.Length >= 100 Then
@@ -402,7 +402,7 @@ Partial Public Class smartesaleinventory
             chFile.Close()
             If FillerSt3 Is Nothing Then
                 ShowWaitCursor1()
-                MsgBox("无法打开文件.", CType(0, Short), "提示")
+                MsgBox("无法打开文件.", MsgBoxStyle.OKOnly, "提示")
                 Exit Sub
             End If
             If FillerSt3.Length >= 100 Then
@@ -441,7 +441,7 @@ Partial Public Class smartesaleinventory
         TextBox1.Text = Trim(TextBox1.Text)
         TextBox10.Text = "1"
         If TextBox1.Text = "" Then
-            MsgBox("无法打开文件.", CType(0, Short), "提示")
+            MsgBox("无法打开文件.", MsgBoxStyle.OKOnly, "提示")
             Exit Sub
         End If
         ShowWaitCursor()
@@ -449,7 +449,7 @@ Partial Public Class smartesaleinventory
         GotNo1 = 0
         If System.IO.File.Exists(OpenTextDir1) = False Then
             ShowWaitCursor1()
-            MsgBox("产品文件无法打开.", CType(0, Short), "提示")
+            MsgBox("产品文件无法打开.", MsgBoxStyle.OKOnly, "提示")
             Exit Sub
         End If
         ' The mirror of the product screen's test: the file is read again, and Ays1 rebuilt,
@@ -461,7 +461,7 @@ Partial Public Class smartesaleinventory
             chFile0.Close()
             If FillerS33 Is Nothing Then
                 ShowWaitCursor1()
-                MsgBox("产品文件无法打开.", CType(0, Short), "提示")
+                MsgBox("产品文件无法打开.", MsgBoxStyle.OKOnly, "提示")
                 Exit Sub
             End If
             If FillerS33.Length >= 100 Then
@@ -475,14 +475,14 @@ Partial Public Class smartesaleinventory
                 Do
                     Dim DotNO9 As String
                     ' Records whose 20 characters at offset 50 are blank are left out of Ays1.
-                    DotNO9 = CType(Trim(FillerS33.Substring(Count1 + 50, 20)), String)
+                    DotNO9 = Trim(FillerS33.Substring(Count1 + 50, 20))
                     If DotNO9 = "" Then
 
                     Else
                         ' Each entry is the 20 characters at offset 50 followed by the 24
                         ' characters at offset 2, so after sorting the list is ordered by the
                         ' offset 50 field first.
-                        DotNO9 = CType(FillerS33.Substring(Count1 + 50, 20) & FillerS33.Substring(Count1 + 2, 24), String)
+                        DotNO9 = FillerS33.Substring(Count1 + 50, 20) & FillerS33.Substring(Count1 + 2, 24)
 
                         Ays1.Add(DotNO9)
                     End If
@@ -521,7 +521,7 @@ Partial Public Class smartesaleinventory
             chFile.Close()
             If FillerSt3 Is Nothing Then
                 ShowWaitCursor1()
-                MsgBox("无法打开文件.", CType(0, Short), "提示")
+                MsgBox("无法打开文件.", MsgBoxStyle.OKOnly, "提示")
                 Exit Sub
             End If
             If FillerSt3.Length >= 100 Then
@@ -555,18 +555,17 @@ Partial Public Class smartesaleinventory
         TextBox1.Text = Trim(TextBox1.Text)
         OpenTextDir1 = RunDataInventory & "\" & TextBox1.Text & ".dtb"
         If System.IO.File.Exists(OpenTextDir1) = False Then
-            MsgBox("无法打开文件.", CType(0, Short), "提示")
+            MsgBox("无法打开文件.", MsgBoxStyle.OKOnly, "提示")
             Exit Sub
         End If
         Dim ii As Integer
         ii = MsgBox("确定删除吗?", MsgBoxStyle.YesNo, "提示")
-        ' MsgBox returns 7 for No; both confirmations must be answered Yes before anything is
-        ' deleted.
-        If ii = 7 Then
+        ' Both confirmations must be answered Yes before anything is deleted.
+        If ii = MsgBoxResult.No Then
             Exit Sub
         End If
         ii = MsgBox("确定删除吗?", MsgBoxStyle.YesNo, "再次确认")
-        If ii = 7 Then
+        If ii = MsgBoxResult.No Then
             Exit Sub
         End If
         ' The count file is deleted first, then its back1 and back2 backup files with the same
@@ -591,14 +590,14 @@ Partial Public Class smartesaleinventory
         ListView3.Columns.Clear()
         ListView3.FullRowSelect = True
         TextBox1.Text = ""
-        ListView3.Columns.Add(New ColHeader("文件", CType(300, Integer), HorizontalAlignment.Left, True))
+        ListView3.Columns.Add(New ColHeader("文件", 300, HorizontalAlignment.Left, True))
         Dim f As System.IO.FileInfo
         For Each f In CGPFile
 
             Dim itm As String()
             Dim Count2 As Integer = 1
             ReDim itm(Count2 - 1)
-            itm(0) = f.Name.ToString()
+            itm(0) = f.Name
 
             ListView3.Items.Add(New ListViewItem(itm))
 
@@ -619,14 +618,14 @@ Partial Public Class smartesaleinventory
         ListView3.Items.Clear()
         ListView3.Columns.Clear()
         ListView3.FullRowSelect = True
-        ListView3.Columns.Add(New ColHeader("文件", CType(300, Integer), HorizontalAlignment.Left, True))
+        ListView3.Columns.Add(New ColHeader("文件", 300, HorizontalAlignment.Left, True))
         Dim f As System.IO.FileInfo
         For Each f In CGPFile
 
             Dim itm As String()
             Dim Count2 As Integer = 1
             ReDim itm(Count2 - 1)
-            itm(0) = f.Name.ToString()
+            itm(0) = f.Name
 
             ListView3.Items.Add(New ListViewItem(itm))
 
@@ -657,14 +656,14 @@ Partial Public Class smartesaleinventory
         ListView3.Items.Clear()
         ListView3.Columns.Clear()
         ListView3.FullRowSelect = True
-        ListView3.Columns.Add(New ColHeader("文件", CType(300, Integer), HorizontalAlignment.Left, True))
+        ListView3.Columns.Add(New ColHeader("文件", 300, HorizontalAlignment.Left, True))
         Dim f As System.IO.FileInfo
         For Each f In CGPFile
 
             Dim itm As String()
             Dim Count2 As Integer = 1
             ReDim itm(Count2 - 1)
-            itm(0) = f.Name.ToString()
+            itm(0) = f.Name
 
             ListView3.Items.Add(New ListViewItem(itm))
 

@@ -278,7 +278,7 @@ Partial Public Class smartesaleinventory
                 Exit Sub
             End If
         Next
-        MsgBox("没有找到数据.", CType(0, Short), "提示")
+        MsgBox("没有找到数据.", MsgBoxStyle.OKOnly, "提示")
     End Sub
 
     '关闭

@@ -73,15 +73,15 @@ Partial Public Class smartesaleinventory
         TextBox6.Text = Trim(TextBox6.Text.Replace(vbNewLine, ""))
         TextBox9.Text = Trim(TextBox9.Text.Replace(vbNewLine, ""))
         If TextBox3.Text.Length() > 24 Then
-            MsgBox("名称(24个词元限制)", CType(0, Short), "提示")
+            MsgBox("名称(24个词元限制)", MsgBoxStyle.OKOnly, "提示")
             Exit Sub
         End If
         If TextBox6.Text.Length() > 4 Then
-            MsgBox("单位(4个词元限制)", CType(0, Short), "提示")
+            MsgBox("单位(4个词元限制)", MsgBoxStyle.OKOnly, "提示")
             Exit Sub
         End If
         If TextBox9.Text.Length() > 20 Then
-            MsgBox("条码(20个词元限制)", CType(0, Short), "提示")
+            MsgBox("条码(20个词元限制)", MsgBoxStyle.OKOnly, "提示")
             Exit Sub
         End If
         Dim Quantity As String = CountHundredths(TextBox7, "盘点数量")
@@ -110,12 +110,12 @@ Partial Public Class smartesaleinventory
     Function CountHundredths(ByVal Box As TextBox, ByVal Title As String) As String
         Box.Text = Trim(Box.Text.Replace(vbNewLine, ""))
         If IsNumeric(Box.Text) = False Then
-            MsgBox(Title & "(必须是数字)", CType(0, Short), "提示")
+            MsgBox(Title & "(必须是数字)", MsgBoxStyle.OKOnly, "提示")
             Return ""
         End If
         Dim T9 As Double = Math.Round(CDbl(Box.Text) * 100)
         If T9 < 0 Or T9 > 9999999999.0 Then
-            MsgBox(Title & "(10个词元限制)", CType(0, Short), "提示")
+            MsgBox(Title & "(10个词元限制)", MsgBoxStyle.OKOnly, "提示")
             Return ""
         End If
         Return Format(CLng(T9), "0000000000")
@@ -158,11 +158,11 @@ Partial Public Class smartesaleinventory
         If ButtomRecord = 0 Then Exit Sub
         Dim ii As Integer
         ii = MsgBox("确定删除吗?", MsgBoxStyle.YesNo, "提示")
-        If ii = 7 Then
+        If ii = MsgBoxResult.No Then
             Exit Sub
         End If
         ii = MsgBox("确定删除吗?", MsgBoxStyle.YesNo, "再次确认")
-        If ii = 7 Then
+        If ii = MsgBoxResult.No Then
             Exit Sub
         End If
         DataSeqNo = (Countd1 + UpButtom) * 100

@@ -48,11 +48,11 @@ Partial Public Class smartesaleproduct
         End If
         Dim ii As Integer
         ii = MsgBox("确定删除吗?", MsgBoxStyle.YesNo, "提示")
-        If ii = 7 Then
+        If ii = MsgBoxResult.No Then
             Exit Sub
         End If
         ii = MsgBox("确定删除吗?", MsgBoxStyle.YesNo, "再次确认")
-        If ii = 7 Then
+        If ii = MsgBoxResult.No Then
             Exit Sub
         End If
         RemoveCursorRecord()

@@ -20,11 +20,11 @@ Partial Public Class smartesaleproduct
     ''' </summary>
     Sub PhotoSave(ByVal Source As String, ByVal RecName As String, ByVal NoneText As String)
         If RecName = "" Then
-            MsgBox("名称是空白.", CType(0, Short), "提示")
+            MsgBox("名称是空白.", MsgBoxStyle.OKOnly, "提示")
             Exit Sub
         End If
         If StorePhoto(Source, RunDataDirProductJpg, RecName) = False Then
-            MsgBox(NoneText, CType(0, Short), "提示")
+            MsgBox(NoneText, MsgBoxStyle.OKOnly, "提示")
             Exit Sub
         End If
         PhotoRedraw()
@@ -62,12 +62,12 @@ Partial Public Class smartesaleproduct
     Private Sub MenuItem53_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem53.Click
         Dim PhotoFile As String = RunDataDirProductJpg & "\" & PhotoRecordName(False) & ".jpg"
         If System.IO.File.Exists(PhotoFile) = False Then
-            MsgBox("没有相片图文件.", CType(0, Short), "提示")
+            MsgBox("没有相片图文件.", MsgBoxStyle.OKOnly, "提示")
             Exit Sub
         End If
         Dim ii As Integer
         ii = MsgBox("确定删除相片图文件吗?", MsgBoxStyle.YesNo, "提示")
-        If ii = 7 Then
+        If ii = MsgBoxResult.No Then
             Exit Sub
         End If
         System.IO.File.Delete(PhotoFile)

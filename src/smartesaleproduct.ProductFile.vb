@@ -75,8 +75,8 @@ Partial Public Class smartesaleproduct
 
             Dim Delfile As System.IO.FileInfo
             For Each Delfile In DrInfo
-                If System.IO.File.Exists(Delfile.FullName.ToString()) Then
-                    System.IO.File.Delete(Delfile.FullName.ToString())
+                If System.IO.File.Exists(Delfile.FullName) Then
+                    System.IO.File.Delete(Delfile.FullName)
                 End If
             Next
 

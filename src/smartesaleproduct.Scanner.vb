@@ -51,7 +51,7 @@ Partial Public Class smartesaleproduct
         Dim textdata As String
         Dim digitox As String
         Dim newtextdata As String = ""
-        textdata = CType(ScreenBuff.ToString, String)
+        textdata = ScreenBuff.ToString
         For contador = 0 To textdata.Length - 1
             digitox = textdata.Substring(contador, 1)
             ' Only characters 32 to 127 are kept, which drops CR, LF and other control bytes.

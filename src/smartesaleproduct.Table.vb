@@ -209,7 +209,7 @@ Partial Public Class smartesaleproduct
             End If
         End If
         If Found < 0 Then
-            MsgBox("没有找到符合条件的数据.", CType(0, Short), "提示")
+            MsgBox("没有找到符合条件的数据.", MsgBoxStyle.OKOnly, "提示")
             Return
         End If
         DataSeqNo = Found * 100
