@@ -82,7 +82,7 @@ Public Class DataDraw
             For LineNo = thisnumber To thisnumber + 5
                 g.DrawLine(pp, 0, RowMax * Row, WideNO, RowMax * Row) '行
                 If DisPlayNo(LineNo) <> "" Then
-                    Dim sa, a As String, i As Int32, j As Int32
+                    Dim sa As String, i As Int32, j As Int32
                     sa = DisPlayNo(LineNo) : j = 0 : n = 0
                     ' Splits on "~". Each field must be followed by a "~"; text after the last "~"
                     ' is dropped. Empty fields keep their index: "B~Name~~" gives StrD(0) = "B",
@@ -94,8 +94,7 @@ Public Class DataDraw
                             If i = j Then
                                 StrD(n) = ""
                             Else
-                                a = sa.Substring(j, i - j) '取得分隔符中的String 
-                                StrD(n) = a
+                                StrD(n) = sa.Substring(j, i - j) '取得分隔符中的String 
                             End If     '将提取的String存入StrD数组 
                             n += 1
                             j = i + 1 '变更起始字符位置 
@@ -190,7 +189,7 @@ Public Class DataDraw
             For LineNo = thisnumber To thisnumber + 5
                 g.DrawLine(pp, 0, RowMax * Row, WideNO, RowMax * Row) '行
                 If DisPlayNo(LineNo) <> "" Then
-                    Dim sa, a As String, i As Int32, j As Int32
+                    Dim sa As String, i As Int32, j As Int32
                     sa = DisPlayNo(LineNo) : j = 0 : n = 0
                     Do
                         i = sa.IndexOf("~", j)    '查找分隔符 
@@ -198,8 +197,7 @@ Public Class DataDraw
                             If i = j Then
                                 StrD(n) = ""
                             Else
-                                a = sa.Substring(j, i - j) '取得分隔符中的String 
-                                StrD(n) = a
+                                StrD(n) = sa.Substring(j, i - j) '取得分隔符中的String 
                             End If     '将提取的String存入StrD数组 
                             n += 1
                             j = i + 1 '变更起始字符位置 
@@ -301,7 +299,7 @@ Public Class DataDraw
             For LineNo = thisnumber To thisnumber + 5
                 g.DrawLine(pp, 0, RowMax * Row, WideNO, RowMax * Row) '行
                 If DisPlayNo(LineNo) <> "" Then
-                    Dim sa, a As String, i As Int32, j As Int32
+                    Dim sa As String, i As Int32, j As Int32
                     sa = DisPlayNo(LineNo) : j = 0 : n = 0            'Pick One line List function:
                     Do
                         i = sa.IndexOf("~", j)    '查找分隔符 
@@ -309,8 +307,7 @@ Public Class DataDraw
                             If i = j Then
                                 StrD(n) = ""
                             Else
-                                a = sa.Substring(j, i - j) '取得分隔符中的String 
-                                StrD(n) = a
+                                StrD(n) = sa.Substring(j, i - j) '取得分隔符中的String 
                             End If     '将提取的String存入StrD数组 
                             n += 1
                             j = i + 1 '变更起始字符位置 
@@ -391,7 +388,7 @@ Public Class DataDraw
             For LineNo = thisnumber To thisnumber + 5
                 g.DrawLine(pp, 0, RowMax * Row, WideNO, RowMax * Row) '行
                 If DisPlayNo(LineNo) <> "" Then
-                    Dim sa, a As String, i As Int32, j As Int32
+                    Dim sa As String, i As Int32, j As Int32
                     sa = DisPlayNo(LineNo) : j = 0 : n = 0            'Pick One line List function:
                     Do
                         i = sa.IndexOf("~", j)    '查找分隔符 
@@ -399,8 +396,7 @@ Public Class DataDraw
                             If i = j Then
                                 StrD(n) = ""
                             Else
-                                a = sa.Substring(j, i - j) '取得分隔符中的String 
-                                StrD(n) = a
+                                StrD(n) = sa.Substring(j, i - j) '取得分隔符中的String 
                             End If     '将提取的String存入StrD数组 
                             n += 1
                             j = i + 1 '变更起始字符位置 
@@ -559,7 +555,7 @@ Public Class DataDraw
             For LineNo = thisnumber To thisnumber + 5
                 g.DrawLine(pp, 0, RowMax * Row, WideNO, RowMax * Row) '行
                 If DisPlayNo(LineNo) <> "" Then
-                    Dim sa, a As String, i As Int32, j As Int32
+                    Dim sa As String, i As Int32, j As Int32
                     sa = DisPlayNo(LineNo) : j = 0 : n = 0
                     Do
                         i = sa.IndexOf("~", j)    '查找分隔符 
@@ -569,8 +565,7 @@ Public Class DataDraw
                             Else
                                 ' Layouts 7/17 and 8 trim each field; the other layouts keep
                                 ' spaces.
-                                a = Trim(sa.Substring(j, i - j)) '取得分隔符中的String 
-                                StrD(n) = a
+                                StrD(n) = Trim(sa.Substring(j, i - j)) '取得分隔符中的String 
                             End If     '将提取的String存入StrD数组 
                             n += 1
                             j = i + 1 '变更起始字符位置 
@@ -761,7 +756,7 @@ Public Class DataDraw
             For LineNo = thisnumber To thisnumber + 5
                 g.DrawLine(pp, 0, RowMax * Row, WideNO, RowMax * Row) '行
                 If DisPlayNo(LineNo) <> "" Then
-                    Dim sa, a As String, i As Int32, j As Int32
+                    Dim sa As String, i As Int32, j As Int32
                     sa = DisPlayNo(LineNo) : j = 0 : n = 0
                     Do
                         i = sa.IndexOf("~", j)    '查找分隔符 
@@ -769,8 +764,7 @@ Public Class DataDraw
                             If i = j Then
                                 StrD(n) = ""
                             Else
-                                a = Trim(sa.Substring(j, i - j)) '取得分隔符中的String 
-                                StrD(n) = a
+                                StrD(n) = Trim(sa.Substring(j, i - j)) '取得分隔符中的String 
                             End If     '将提取的String存入StrD数组 
                             n += 1
                             j = i + 1 '变更起始字符位置 
@@ -905,7 +899,7 @@ Public Class DataDraw
             For LineNo = thisnumber To thisnumber + 5
                 g.DrawLine(pp, 0, RowMax * Row, WideNO, RowMax * Row) '行
                 If DisPlayNo(LineNo) <> "" Then
-                    Dim sa, a As String, i As Int32, j As Int32
+                    Dim sa As String, i As Int32, j As Int32
                     sa = DisPlayNo(LineNo) : j = 0 : n = 0
                     Do
                         i = sa.IndexOf("~", j)    '查找分隔符 
@@ -913,8 +907,7 @@ Public Class DataDraw
                             If i = j Then
                                 StrD(n) = ""
                             Else
-                                a = sa.Substring(j, i - j) '取得分隔符中的String 
-                                StrD(n) = a
+                                StrD(n) = sa.Substring(j, i - j) '取得分隔符中的String 
                             End If     '将提取的String存入StrD数组 
                             n += 1
                             j = i + 1 '变更起始字符位置 

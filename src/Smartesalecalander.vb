@@ -86,17 +86,13 @@ Public Class Smartesalecalander
             ''' descending order. Both arguments must be SortWrapper instances, or CType throws.
             ''' </summary>
             Public Function Compare(ByVal x As Object, ByVal y As Object) As Int32 Implements System.Collections.IComparer.Compare
-                Dim compareResult As Int32
-
                 Dim wrapper1 As SortWrapper = CType(x, SortWrapper)
                 Dim wrapper2 As SortWrapper = CType(y, SortWrapper)
 
                 Dim value1 As String = wrapper1.sortItem.SubItems(wrapper1.sortColumn).Text
                 Dim value2 As String = wrapper2.sortItem.SubItems(wrapper2.sortColumn).Text
 
-                compareResult = CType(value1.CompareTo(value2) * (IIf(ascending, 1, -1)), Int32)
-
-                Return compareResult
+                Return CType(value1.CompareTo(value2) * (IIf(ascending, 1, -1)), Int32)
             End Function 'Compare
         End Class
 
@@ -333,10 +329,7 @@ Public Class Smartesalecalander
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Tan1 = 1
         Lview1 = 0
-        Dim Pt1 As Point
-        Pt1.X = 0
-        Pt1.Y = 0
-        Panel1.Location = Pt1
+        Panel1.Location = New Point(0, 0)
         Panel1.Visible = True
         Panel7.Visible = False
         OpenTextDir1 = RunDataDir & "\smartSalescalandertext1.txt"
@@ -349,20 +342,17 @@ Public Class Smartesalecalander
         ListView1.Visible = False
         ListView1.Items.Clear()
         ListView1.Columns.Clear()
-        Dim Myfont As System.Drawing.Font = New Font("Arial", 12, FontStyle.Regular)
-        ListView1.Font = Myfont
+        ListView1.Font = New Font("Arial", 12, FontStyle.Regular)
         ListView1.Columns.Add(New ColHeader("搜索条件", 300, HorizontalAlignment.Left, True))
         Dim sr1 As New System.IO.StreamReader(OpenTextDir1, System.Text.Encoding.Default)
         Dim tp As String
-        Dim sArray() As String
         Dim dArray() As String
 
         While sr1.Peek <> -1
             tp = sr1.ReadLine()
             ReDim dArray(0)
             dArray(0) = tp
-            sArray = dArray
-            ListView1.Items.Add(New ListViewItem(sArray))
+            ListView1.Items.Add(New ListViewItem(dArray))
         End While
         sr1.Close()
         ListView1.Visible = True
@@ -380,10 +370,7 @@ Public Class Smartesalecalander
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Tan1 = 13
         Lview1 = 0
-        Dim Pt2 As Point
-        Pt2.X = 0
-        Pt2.Y = 0
-        Panel1.Location = Pt2
+        Panel1.Location = New Point(0, 0)
         Panel1.Visible = True
         Panel7.Visible = False
 
@@ -396,20 +383,17 @@ Public Class Smartesalecalander
         ListView1.Visible = False
         ListView1.Items.Clear()
         ListView1.Columns.Clear()
-        Dim Myfont As System.Drawing.Font = New Font("Arial", 12, FontStyle.Regular)
-        ListView1.Font = Myfont
+        ListView1.Font = New Font("Arial", 12, FontStyle.Regular)
         ListView1.Columns.Add(New ColHeader("搜索条件", 300, HorizontalAlignment.Left, True))
         Dim sr1 As New System.IO.StreamReader(OpenTextDir1, System.Text.Encoding.Default)
         Dim tp As String
-        Dim sArray() As String
         Dim dArray() As String
 
         While sr1.Peek <> -1
             tp = sr1.ReadLine()
             ReDim dArray(0)
             dArray(0) = tp
-            sArray = dArray
-            ListView1.Items.Add(New ListViewItem(sArray))
+            ListView1.Items.Add(New ListViewItem(dArray))
         End While
         sr1.Close()
         ListView1.Visible = True
@@ -426,9 +410,7 @@ Public Class Smartesalecalander
         Dim itm As Object
         ' Notes longer than 320 characters are refused before anything is written.
         If TextBox15.Text.Length > 320 Then
-            Dim msgInfo1 As String
-            msgInfo1 = "320个词元限制."
-            MsgBox(msgInfo1, MsgBoxStyle.OKOnly, "提示")
+            MsgBox("320个词元限制.", MsgBoxStyle.OKOnly, "提示")
             Exit Sub
         End If
 
@@ -446,9 +428,7 @@ Public Class Smartesalecalander
                 Chr1 = 1
             End If
             If Chr1 = 0 Then
-                Dim msg1 As String
-                msg1 = "程序未发现.(PdaWriteContact.exe)"
-                MsgBox(msg1, MsgBoxStyle.OKOnly, "提示")
+                MsgBox("程序未发现.(PdaWriteContact.exe)", MsgBoxStyle.OKOnly, "提示")
                 Exit Sub
             End If
             OpenTextDir1 = RunDataDir & "\SmartSalescalanderscreen.txt"
@@ -494,7 +474,6 @@ Public Class Smartesalecalander
             Findex1 = 0
             If Not System.IO.File.Exists(OpenTextDir1) Then
                 Dim sw4 As New System.IO.StreamWriter(OpenTextDir1, False, System.Text.Encoding.UTF8)
-                Dim yy1 As String
                 sw4.WriteLine(TextBox13.Text)
                 If stexts.IndexOf("##") >= 0 Then
                     ii = 0
@@ -502,8 +481,7 @@ Public Class Smartesalecalander
                         SFNumber = stexts.IndexOf("##", ii)
                         If SFNumber >= 0 Then
                             If SFNumber > ii Then
-                                yy1 = TextBox13.Text
-                                If yy1 <> stexts.Substring(ii, SFNumber - ii) Then
+                                If TextBox13.Text <> stexts.Substring(ii, SFNumber - ii) Then
                                     sw4.WriteLine(stexts.Substring(ii, SFNumber - ii))
                                 End If
                             Else
@@ -534,7 +512,6 @@ Public Class Smartesalecalander
             Findex1 = 0
             If Not System.IO.File.Exists(OpenTextDir1) Then
                 Dim sw3 As New System.IO.StreamWriter(OpenTextDir1, False, System.Text.Encoding.UTF8)
-                Dim yy2 As String
                 sw3.WriteLine(TextBox1.Text)
                 If stexts.IndexOf("##") >= 0 Then
                     ii = 0
@@ -542,8 +519,7 @@ Public Class Smartesalecalander
                         SFNumber = stexts.IndexOf("##", ii)
                         If SFNumber >= 0 Then
                             If SFNumber > ii Then
-                                yy2 = TextBox1.Text
-                                If yy2 <> stexts.Substring(ii, SFNumber - ii) Then
+                                If TextBox1.Text <> stexts.Substring(ii, SFNumber - ii) Then
                                     sw3.WriteLine(stexts.Substring(ii, SFNumber - ii))
                                 End If
                             Else
@@ -671,9 +647,7 @@ Public Class Smartesalecalander
     End Sub
 
     Private Sub ListView1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListView1.SelectedIndexChanged
-        Dim Hb1 As Integer
-        Hb1 = ListView1.SelectedIndices.Count
-        If Hb1 > 0 Then
+        If ListView1.SelectedIndices.Count > 0 Then
             ' Uses the focused row rather than SelectedIndices.
             Lview1 = ListView1.FocusedItem.Index
         End If

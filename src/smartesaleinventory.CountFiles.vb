@@ -161,8 +161,7 @@ Partial Public Class smartesaleinventory
 
             Dim CGPDir As New System.IO.DirectoryInfo(RunDataInventory)
             Dim CGPFile() As System.IO.FileInfo = CGPDir.GetFiles("*.dtb")
-            Dim drawFont As New System.Drawing.Font("Arial", 10, System.Drawing.FontStyle.Regular)
-            ListView3.Font = drawFont
+            ListView3.Font = New System.Drawing.Font("Arial", 10, System.Drawing.FontStyle.Regular)
             ListView3.Items.Clear()
             ListView3.FullRowSelect = True
             ListView3.Columns.Add(New ColHeader("文件", 300, HorizontalAlignment.Left, True))
@@ -171,18 +170,13 @@ Partial Public Class smartesaleinventory
             ' name without it, since .dtb is appended whenever a file is opened.
             For Each f In CGPFile
 
-                Dim itm As String()
-                Dim Count2 As Integer = 1
-                ReDim itm(Count2 - 1)
+                Dim itm(0) As String
                 itm(0) = f.Name
 
                 ListView3.Items.Add(New ListViewItem(itm))
 
             Next f
-            Dim PanelPoint101 As New Point
-            PanelPoint101.X = 0
-            PanelPoint101.Y = 0
-            Panel2.Location = PanelPoint101
+            Panel2.Location = New Point(0, 0)
             Panel2.Visible = True
             ToolBarF()
             Menu = MainMenu1
@@ -417,10 +411,7 @@ Partial Public Class smartesaleinventory
         End If
         ShowWaitCursor1()
         Panel2.Visible = False
-        Dim PanelPoint101 As New Point
-        PanelPoint101.X = 0
-        PanelPoint101.Y = 0
-        Panel3.Location = PanelPoint101
+        Panel3.Location = New Point(0, 0)
         Panel3.Visible = True
         ToolBarF()
         ToolBar1.Buttons(7).Visible = True
@@ -536,10 +527,7 @@ Partial Public Class smartesaleinventory
         End If
         ShowWaitCursor1()
         Panel2.Visible = False
-        Dim PanelPoint101 As New Point
-        PanelPoint101.X = 0
-        PanelPoint101.Y = 0
-        Panel3.Location = PanelPoint101
+        Panel3.Location = New Point(0, 0)
         Panel3.Visible = True
         ToolBarF()
         ToolBar1.Buttons(7).Visible = True
@@ -581,11 +569,9 @@ Partial Public Class smartesaleinventory
         End If
         ' The file list is rebuilt so the deleted file disappears, and TextBox1 is cleared so the
         ' name no longer points to it.
-        Dim drawFont As System.Drawing.Font
         Dim CGPDir As New System.IO.DirectoryInfo(RunDataInventory)
         Dim CGPFile() As System.IO.FileInfo = CGPDir.GetFiles("*.dtb")
-        drawFont = New System.Drawing.Font("Arial", 10, System.Drawing.FontStyle.Regular)
-        ListView3.Font = drawFont
+        ListView3.Font = New System.Drawing.Font("Arial", 10, System.Drawing.FontStyle.Regular)
         ListView3.Items.Clear()
         ListView3.Columns.Clear()
         ListView3.FullRowSelect = True
@@ -594,9 +580,7 @@ Partial Public Class smartesaleinventory
         Dim f As System.IO.FileInfo
         For Each f In CGPFile
 
-            Dim itm As String()
-            Dim Count2 As Integer = 1
-            ReDim itm(Count2 - 1)
+            Dim itm(0) As String
             itm(0) = f.Name
 
             ListView3.Items.Add(New ListViewItem(itm))
@@ -610,11 +594,9 @@ Partial Public Class smartesaleinventory
         DirS0 = ""
         Panel2.Visible = True
         Panel3.Visible = False
-        Dim drawFont As System.Drawing.Font
         Dim CGPDir As New System.IO.DirectoryInfo(RunDataInventory)
         Dim CGPFile() As System.IO.FileInfo = CGPDir.GetFiles("*.dtb")
-        drawFont = New System.Drawing.Font("Arial", 10, System.Drawing.FontStyle.Regular)
-        ListView3.Font = drawFont
+        ListView3.Font = New System.Drawing.Font("Arial", 10, System.Drawing.FontStyle.Regular)
         ListView3.Items.Clear()
         ListView3.Columns.Clear()
         ListView3.FullRowSelect = True
@@ -622,9 +604,7 @@ Partial Public Class smartesaleinventory
         Dim f As System.IO.FileInfo
         For Each f In CGPFile
 
-            Dim itm As String()
-            Dim Count2 As Integer = 1
-            ReDim itm(Count2 - 1)
+            Dim itm(0) As String
             itm(0) = f.Name
 
             ListView3.Items.Add(New ListViewItem(itm))
@@ -648,11 +628,9 @@ Partial Public Class smartesaleinventory
         DirS0 = ""
         Panel2.Visible = True
         Panel3.Visible = False
-        Dim drawFont As System.Drawing.Font
         Dim CGPDir As New System.IO.DirectoryInfo(RunDataInventory)
         Dim CGPFile() As System.IO.FileInfo = CGPDir.GetFiles("*.dtb")
-        drawFont = New System.Drawing.Font("Arial", 10, System.Drawing.FontStyle.Regular)
-        ListView3.Font = drawFont
+        ListView3.Font = New System.Drawing.Font("Arial", 10, System.Drawing.FontStyle.Regular)
         ListView3.Items.Clear()
         ListView3.Columns.Clear()
         ListView3.FullRowSelect = True
@@ -660,9 +638,7 @@ Partial Public Class smartesaleinventory
         Dim f As System.IO.FileInfo
         For Each f In CGPFile
 
-            Dim itm As String()
-            Dim Count2 As Integer = 1
-            ReDim itm(Count2 - 1)
+            Dim itm(0) As String
             itm(0) = f.Name
 
             ListView3.Items.Add(New ListViewItem(itm))

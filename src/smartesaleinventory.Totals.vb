@@ -33,15 +33,12 @@ Partial Public Class smartesaleinventory
         l_DataView22.AllowNew = False
         Dim I, J As Integer
         Dim wGrossWeight, wNetWeight As Double
-        Dim sortColIndex As Integer
-        Dim Str, StN1, StN2, StN4 As String
+        Dim StN1, StN2, StN4 As String
         Dim TmpRow As DataRow
         Dim m_Table As DataTable
         l_DataView22.RowFilter = FillerSeqSearch
-        Str = "名称"
-        l_DataView22.Sort = Str
-        sortColIndex = 0
-        SendNo = sortColIndex
+        l_DataView22.Sort = "名称"
+        SendNo = 0
         ' Clearing DataSource first makes the grid rebind to the new view.
         DataGrid3.DataSource = Nothing
         DataGrid3.DataSource = l_DataView22
@@ -136,19 +133,13 @@ Partial Public Class smartesaleinventory
             TmpRow(2) = jks.Substring(0, Math.Max(J, 0)) + FillerX
             m_DataSet4.Tables(0).Rows.Add(TmpRow)
         End If
-        Dim currentcell As System.Drawing.Point
-
-        currentcell.X = 0
-        currentcell.Y = 0
-        Panel10.Location = currentcell
+        Panel10.Location = New Point(0, 0)
         Panel10.Visible = True
         Me.Menu = MainMenu8
         m_DataSet4.AcceptChanges()
         m_dataview22 = New DataView(m_DataSet4.Tables(0))
 
-        Dim myFont As System.Drawing.Font
-        myFont = New System.Drawing.Font("Arial", 10, System.Drawing.FontStyle.Regular)
-        DataGrid4.Font = myFont
+        DataGrid4.Font = New System.Drawing.Font("Arial", 10, System.Drawing.FontStyle.Regular)
         DataGrid4.Visible = True
         DataGrid4.DataSource = Nothing
         DataGrid4.DataSource = m_dataview22

@@ -55,10 +55,7 @@ Partial Public Class smartesaleinventory
         TextBox5.Text = FormatNumber(CLng(Rec.Substring(84, 10)) / 100, 2, TriState.True, TriState.True, TriState.True)
         ToolBarF()
         Panelp2.Visible = False
-        Dim FBox As New Point
-        FBox.X = 0
-        FBox.Y = 0
-        Panel1.Location = FBox
+        Panel1.Location = New Point(0, 0)
         Panel1.Visible = True
         Menu = MainMenu7
         TextBox3.Focus()
@@ -139,10 +136,7 @@ Partial Public Class smartesaleinventory
         Panel1.Visible = False
         Panel7.Visible = False
         Panel6.Visible = False
-        Dim PanelPoint101 As New Point
-        PanelPoint101.X = 0
-        PanelPoint101.Y = 0
-        Panelp2.Location = PanelPoint101
+        Panelp2.Location = New Point(0, 0)
         Panelp2.Visible = True
         For Each Tbutton As ToolBarButton In ToolBar1.Buttons
             Tbutton.Visible = True

@@ -65,9 +65,7 @@ Partial Public Class smartesaleproduct
             MsgBox("没有相片图文件.", MsgBoxStyle.OKOnly, "提示")
             Exit Sub
         End If
-        Dim ii As Integer
-        ii = MsgBox("确定删除相片图文件吗?", MsgBoxStyle.YesNo, "提示")
-        If ii = MsgBoxResult.No Then
+        If MsgBox("确定删除相片图文件吗?", MsgBoxStyle.YesNo, "提示") = MsgBoxResult.No Then
             Exit Sub
         End If
         System.IO.File.Delete(PhotoFile)

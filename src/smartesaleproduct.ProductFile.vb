@@ -224,10 +224,7 @@ Partial Public Class smartesaleproduct
         ToolBarF()
 
         Me.Panelp2.Visible = False
-        Dim FBox As New Point
-        FBox.X = 0
-        FBox.Y = 0
-        Me.Panel1.Location = FBox
+        Me.Panel1.Location = New Point(0, 0)
         Me.Panel1.Visible = True
         Me.Menu = MainMenu6
 
@@ -250,10 +247,7 @@ Partial Public Class smartesaleproduct
         Me.TextBox9.Text = ""
 
         Me.Panelp2.Visible = False
-        Dim FBox As New Point
-        FBox.X = 0
-        FBox.Y = 0
-        Me.Panel1.Location = FBox
+        Me.Panel1.Location = New Point(0, 0)
         Me.Panel1.Visible = True
         Me.Menu = MainMenu6
 
@@ -701,11 +695,7 @@ LastUpdateB1:
         UpButtom = 0
         Count = 0
 
-        Dim newpoint1 As New Point
-        newpoint1.X = 0
-        newpoint1.Y = 0
-
-        Me.Panelp2.Location = newpoint1
+        Me.Panelp2.Location = New Point(0, 0)
         Me.Panelp2.Visible = True
 
         ' Puts record ButtomRecord6 (1-based) on screen. It goes on the top row when six records

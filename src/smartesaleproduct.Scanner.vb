@@ -47,7 +47,6 @@ Partial Public Class smartesaleproduct
     End Sub
     Private Sub DisplayData(ByVal sender As Object, ByVal e As EventArgs)
         Dim contador As Integer
-        Dim contadorx As Integer = 0
         Dim textdata As String
         Dim digitox As String
         Dim newtextdata As String = ""
