@@ -17,7 +17,7 @@ Public Class DataDraw
     ''' <summary>
     ''' Top-left point where draw places Bmp2.
     ''' </summary>
-    Private chords As New Point 'chords为坐标
+    Private coords As New Point 'coords为坐标
 
     ''' <summary>
     ''' Dividing by 1 leaves loc unchanged, so dd is always 0 and X is always 0; only Y moves. For
@@ -29,7 +29,7 @@ Public Class DataDraw
         dd = loc - bb * 1
         bb = bb * SubWideNO '行
         dd = dd * WideNO '列  
-        chords = New Point(dd, bb)
+        coords = New Point(dd, bb)
         Position = loc
     End Sub
 
@@ -71,8 +71,8 @@ Public Class DataDraw
         g.FillRectangle(New SolidBrush(Color.White), 0, 0, WideNO, SubWideNO) '刷新图片
         Dim Row As Short, RowMax As Short, n As Int32 '行数
         Dim LineNo As Short
-        Dim NR, SpcLen As String
-        Dim NRLen, LNI, LNJ, LNK, OK As Int32
+        Dim NR, LineText As String
+        Dim NRLen, LNI, LNJ, LNK, WordTooWide As Int32
         ' RowMax is the row height in pixels. Row n starts at y = 39 * n, so six rows end at y =
         ' 234. Text lines inside a row sit at offsets 0, 13 and 26.
         Row = 0 : RowMax = 39
@@ -129,8 +129,8 @@ Public Class DataDraw
                     ' 11 are kept (110 px), the 12th makes 120, so the result is 11 characters
                     ' plus "..". NRLen is an integer, so each width is rounded on every addition.
                     For n = 0 To StrD(1).Length - 1
-                        Dim TempFont As SizeF = g.MeasureString(StrD(1).Substring(n, 1), f)
-                        NRLen = NRLen + TempFont.Width
+                        Dim PieceSize As SizeF = g.MeasureString(StrD(1).Substring(n, 1), f)
+                        NRLen = NRLen + PieceSize.Width
                         If NRLen >= 115 Then
                             NR = NR & ".." : Exit For
                         Else
@@ -145,8 +145,8 @@ Public Class DataDraw
                     ' from x 224.
                     NR = "" : NRLen = 0
                     For n = 0 To StrD(3).Length - 1
-                        Dim TempFont As SizeF = g.MeasureString(StrD(3).Substring(n, 1), f)
-                        NRLen = NRLen + TempFont.Width
+                        Dim PieceSize As SizeF = g.MeasureString(StrD(3).Substring(n, 1), f)
+                        NRLen = NRLen + PieceSize.Width
                         If NRLen >= 220 Then
                             NR = NR & ".." : Exit For
                         Else
@@ -168,8 +168,8 @@ Public Class DataDraw
                     ' Same cut rule with a 120 px limit, for the field that starts at x 120.
                     NR = "" : NRLen = 0
                     For n = 0 To StrD(6).Length - 1
-                        Dim TempFont As SizeF = g.MeasureString(StrD(6).Substring(n, 1), f)
-                        NRLen = NRLen + TempFont.Width
+                        Dim PieceSize As SizeF = g.MeasureString(StrD(6).Substring(n, 1), f)
+                        NRLen = NRLen + PieceSize.Width
                         If NRLen >= 120 Then
                             NR = NR & ".." : Exit For
                         Else
@@ -243,8 +243,8 @@ Public Class DataDraw
                     brb = New SolidBrush(Color.DarkBlue)
                     NR = "" : NRLen = 0
                     For n = 0 To StrD(1).Length - 1
-                        Dim TempFont As SizeF = g.MeasureString(StrD(1).Substring(n, 1), f)
-                        NRLen = NRLen + TempFont.Width
+                        Dim PieceSize As SizeF = g.MeasureString(StrD(1).Substring(n, 1), f)
+                        NRLen = NRLen + PieceSize.Width
                         If NRLen >= 115 Then
                             NR = NR & ".." : Exit For
                         Else
@@ -257,8 +257,8 @@ Public Class DataDraw
 
                     NR = "" : NRLen = 0
                     For n = 0 To StrD(3).Length - 1
-                        Dim TempFont As SizeF = g.MeasureString(StrD(3).Substring(n, 1), f)
-                        NRLen = NRLen + TempFont.Width
+                        Dim PieceSize As SizeF = g.MeasureString(StrD(3).Substring(n, 1), f)
+                        NRLen = NRLen + PieceSize.Width
                         If NRLen >= 220 Then
                             NR = NR & ".." : Exit For
                         Else
@@ -278,8 +278,8 @@ Public Class DataDraw
 
                     NR = "" : NRLen = 0
                     For n = 0 To StrD(6).Length - 1
-                        Dim TempFont As SizeF = g.MeasureString(StrD(6).Substring(n, 1), f)
-                        NRLen = NRLen + TempFont.Width
+                        Dim PieceSize As SizeF = g.MeasureString(StrD(6).Substring(n, 1), f)
+                        NRLen = NRLen + PieceSize.Width
                         If NRLen >= 120 Then
                             NR = NR & ".." : Exit For
                         Else
@@ -351,8 +351,8 @@ Public Class DataDraw
                     brb = New SolidBrush(Color.DarkBlue)
                     NR = "" : NRLen = 0
                     For n = 0 To StrD(1).Length - 1
-                        Dim TempFont As SizeF = g.MeasureString(StrD(1).Substring(n, 1), f)
-                        NRLen = NRLen + TempFont.Width
+                        Dim PieceSize As SizeF = g.MeasureString(StrD(1).Substring(n, 1), f)
+                        NRLen = NRLen + PieceSize.Width
                         ' Product titles have no column at x 120 to avoid, so the cut limit is 135
                         ' px.
                         If NRLen >= 135 Then
@@ -435,7 +435,7 @@ Public Class DataDraw
                     picpick.Dispose()
 
                     brb = New SolidBrush(Color.DarkBlue)
-                    NR = "" : SpcLen = ""
+                    NR = "" : LineText = ""
                     NRLen = 0 : LNI = 0 : LNJ = 0
                     ' Line breaks become spaces so that wrapping sees one line of text.
                     sa = Trim(StrD(1)) : sa = sa.Replace(vbCrLf, " ") : sa = Trim(sa)
@@ -446,18 +446,18 @@ Public Class DataDraw
                         StrD(j) = ""
                     Next
                     ReDim Preserve StrD(Math.Max(40, 15 + sa.Length))
-                    LNI = 0 : SpcLen = "" : OK = 0
-                    ' First pass: if any word followed by a space is wider than 180 px, OK = 1 and
-                    ' the text is wrapped by character instead of by word. The final word, which
-                    ' has no space after it, is not checked.
+                    LNI = 0 : LineText = "" : WordTooWide = 0
+                    ' First pass: if any word followed by a space is wider than 180 px,
+                    ' WordTooWide = 1 and the text is wrapped by character instead of by word. The
+                    ' final word, which has no space after it, is not checked.
                     Do
                         LNJ = sa.IndexOf(" ", LNI)    '查找分隔符 
                         If LNJ >= 0 Then
                             If LNJ > LNI Then
                                 NR = sa.Substring(LNI, LNJ - LNI)
-                                Dim TempFont As SizeF = g.MeasureString(NR, f) 'Measure a string  
-                                If TempFont.Width > 180 Then
-                                    OK = 1 : Exit Do
+                                Dim PieceSize As SizeF = g.MeasureString(NR, f) 'Measure a string  
+                                If PieceSize.Width > 180 Then
+                                    WordTooWide = 1 : Exit Do
                                 End If
                             End If
                             LNI = LNJ + 1
@@ -465,22 +465,22 @@ Public Class DataDraw
                     Loop Until LNJ < 0
                     ' Word wrapping is used only when the text has a space and no word is too
                     ' wide. Text that is a single word takes the character branch.
-                    If (sa.IndexOf(" ") > 0 And OK = 0) Then
-                        LNI = 0 : SpcLen = "" : j = 15
+                    If (sa.IndexOf(" ") > 0 And WordTooWide = 0) Then
+                        LNI = 0 : LineText = "" : j = 15
                         ' Greedy word wrap into lines of at most 210 px. Each line starts as
-                        ' SpcLen & " " & word, so the first line keeps a leading space. Runs of
+                        ' LineText & " " & word, so the first line keeps a leading space. Runs of
                         ' spaces are skipped because LNJ > LNI fails.
                         Do
                             LNJ = sa.IndexOf(" ", LNI)    '查找分隔符 
                             If LNJ >= 0 Then
                                 If LNJ > LNI Then
-                                    NR = SpcLen & " " & sa.Substring(LNI, LNJ - LNI)
-                                    Dim TempFont As SizeF = g.MeasureString(NR, f)
-                                    If TempFont.Width > 210 Then '如果加一个空格符后太长 
-                                        StrD(j) = SpcLen : j = j + 1
-                                        SpcLen = sa.Substring(LNI, LNJ - LNI)
+                                    NR = LineText & " " & sa.Substring(LNI, LNJ - LNI)
+                                    Dim PieceSize As SizeF = g.MeasureString(NR, f)
+                                    If PieceSize.Width > 210 Then '如果加一个空格符后太长 
+                                        StrD(j) = LineText : j = j + 1
+                                        LineText = sa.Substring(LNI, LNJ - LNI)
                                     Else
-                                        SpcLen = NR
+                                        LineText = NR
                                     End If
                                 End If
                                 LNI = LNJ + 1
@@ -489,10 +489,10 @@ Public Class DataDraw
                         ' Handles the text after the last space. If adding it would pass 210 px,
                         ' the current line is stored and the tail gets its own line.
                         LNK = sa.Length
-                        NR = SpcLen & " " & sa.Substring(LNI, LNK - LNI)
-                        Dim TailFont As SizeF = g.MeasureString(NR, f)
-                        If TailFont.Width > 210 Then '如果加一个空格符后太长 
-                            StrD(j) = SpcLen : j = j + 1
+                        NR = LineText & " " & sa.Substring(LNI, LNK - LNI)
+                        Dim TailSize As SizeF = g.MeasureString(NR, f)
+                        If TailSize.Width > 210 Then '如果加一个空格符后太长 
+                            StrD(j) = LineText : j = j + 1
                             StrD(j) = sa.Substring(LNI, LNK - LNI) : j = j + 1
                         Else
                             StrD(j) = NR : j = j + 1
@@ -504,8 +504,8 @@ Public Class DataDraw
                         ' 210 px or more. That character is kept on the line, and the counter
                         ' restarts at 0.
                         For LNI = 0 To sa.Length - 1
-                            Dim TempFont As SizeF = g.MeasureString(sa.Substring(LNI, 1), f)
-                            NRLen = NRLen + TempFont.Width
+                            Dim PieceSize As SizeF = g.MeasureString(sa.Substring(LNI, 1), f)
+                            NRLen = NRLen + PieceSize.Width
                             If NRLen >= 210 Then
                                 StrD(j) = Trim(sa.Substring(LNK, LNI + 1 - LNK))
                                 LNK = LNI + 1 : j = j + 1 : NRLen = 0
@@ -666,43 +666,43 @@ Public Class DataDraw
                         StrD(j) = ""
                     Next
                     ReDim Preserve StrD(Math.Max(40, 15 + sa.Length))
-                    LNI = 0 : SpcLen = "" : OK = 0
+                    LNI = 0 : LineText = "" : WordTooWide = 0
                     Do
                         LNJ = sa.IndexOf(" ", LNI)    '查找分隔符 
                         If LNJ >= 0 Then
                             If LNJ > LNI Then
                                 NR = sa.Substring(LNI, LNJ - LNI)
-                                Dim TempFont As SizeF = g.MeasureString(NR, f) 'Measure a string  
-                                If TempFont.Width > 180 Then
-                                    OK = 1 : Exit Do
+                                Dim PieceSize As SizeF = g.MeasureString(NR, f) 'Measure a string  
+                                If PieceSize.Width > 180 Then
+                                    WordTooWide = 1 : Exit Do
                                 End If
                             End If
                             LNI = LNJ + 1
                         End If
                     Loop Until LNJ < 0
-                    If (sa.IndexOf(" ") > 0 And OK = 0) Then
-                        LNI = 0 : SpcLen = "" : j = 15
+                    If (sa.IndexOf(" ") > 0 And WordTooWide = 0) Then
+                        LNI = 0 : LineText = "" : j = 15
                         Do
                             LNJ = sa.IndexOf(" ", LNI)    '查找分隔符 
                             If LNJ >= 0 Then
                                 If LNJ > LNI Then
-                                    NR = SpcLen & " " & sa.Substring(LNI, LNJ - LNI)
-                                    Dim TempFont As SizeF = g.MeasureString(NR, f)
-                                    If TempFont.Width > 210 Then '如果加一个空格符后太长 
-                                        StrD(j) = SpcLen : j = j + 1
-                                        SpcLen = sa.Substring(LNI, LNJ - LNI)
+                                    NR = LineText & " " & sa.Substring(LNI, LNJ - LNI)
+                                    Dim PieceSize As SizeF = g.MeasureString(NR, f)
+                                    If PieceSize.Width > 210 Then '如果加一个空格符后太长 
+                                        StrD(j) = LineText : j = j + 1
+                                        LineText = sa.Substring(LNI, LNJ - LNI)
                                     Else
-                                        SpcLen = NR
+                                        LineText = NR
                                     End If
                                 End If
                                 LNI = LNJ + 1
                             End If
                         Loop Until LNJ < 0
                         LNK = sa.Length
-                        NR = SpcLen & " " & sa.Substring(LNI, LNK - LNI)
-                        Dim TailFont As SizeF = g.MeasureString(NR, f)
-                        If TailFont.Width > 210 Then '如果加一个空格符后太长 
-                            StrD(j) = SpcLen : j = j + 1
+                        NR = LineText & " " & sa.Substring(LNI, LNK - LNI)
+                        Dim TailSize As SizeF = g.MeasureString(NR, f)
+                        If TailSize.Width > 210 Then '如果加一个空格符后太长 
+                            StrD(j) = LineText : j = j + 1
                             StrD(j) = sa.Substring(LNI, LNK - LNI) : j = j + 1
                         Else
                             StrD(j) = NR : j = j + 1
@@ -711,8 +711,8 @@ Public Class DataDraw
                         NRLen = 0 : j = 15
                         LNK = 0
                         For LNI = 0 To sa.Length - 1
-                            Dim TempFont As SizeF = g.MeasureString(sa.Substring(LNI, 1), f)
-                            NRLen = NRLen + TempFont.Width
+                            Dim PieceSize As SizeF = g.MeasureString(sa.Substring(LNI, 1), f)
+                            NRLen = NRLen + PieceSize.Width
                             If NRLen >= 210 Then
                                 StrD(j) = Trim(sa.Substring(LNK, LNI + 1 - LNK))
                                 LNK = LNI + 1 : j = j + 1 : NRLen = 0
@@ -806,43 +806,43 @@ Public Class DataDraw
                         StrD(j) = ""
                     Next
                     ReDim Preserve StrD(Math.Max(40, 15 + sa.Length))
-                    LNI = 0 : SpcLen = "" : OK = 0
+                    LNI = 0 : LineText = "" : WordTooWide = 0
                     Do
                         LNJ = sa.IndexOf(" ", LNI)    '查找分隔符 
                         If LNJ >= 0 Then
                             If LNJ > LNI Then
                                 NR = sa.Substring(LNI, LNJ - LNI)
-                                Dim TempFont As SizeF = g.MeasureString(NR, f) 'Measure a string  
-                                If TempFont.Width > 180 Then
-                                    OK = 1 : Exit Do
+                                Dim PieceSize As SizeF = g.MeasureString(NR, f) 'Measure a string  
+                                If PieceSize.Width > 180 Then
+                                    WordTooWide = 1 : Exit Do
                                 End If
                             End If
                             LNI = LNJ + 1
                         End If
                     Loop Until LNJ < 0
-                    If (sa.IndexOf(" ") > 0 And OK = 0) Then
-                        LNI = 0 : SpcLen = "" : j = 15
+                    If (sa.IndexOf(" ") > 0 And WordTooWide = 0) Then
+                        LNI = 0 : LineText = "" : j = 15
                         Do
                             LNJ = sa.IndexOf(" ", LNI)    '查找分隔符 
                             If LNJ >= 0 Then
                                 If LNJ > LNI Then
-                                    NR = SpcLen & " " & sa.Substring(LNI, LNJ - LNI)
-                                    Dim TempFont As SizeF = g.MeasureString(NR, f)
-                                    If TempFont.Width > 210 Then '如果加一个空格符后太长 
-                                        StrD(j) = SpcLen : j = j + 1
-                                        SpcLen = sa.Substring(LNI, LNJ - LNI)
+                                    NR = LineText & " " & sa.Substring(LNI, LNJ - LNI)
+                                    Dim PieceSize As SizeF = g.MeasureString(NR, f)
+                                    If PieceSize.Width > 210 Then '如果加一个空格符后太长 
+                                        StrD(j) = LineText : j = j + 1
+                                        LineText = sa.Substring(LNI, LNJ - LNI)
                                     Else
-                                        SpcLen = NR
+                                        LineText = NR
                                     End If
                                 End If
                                 LNI = LNJ + 1
                             End If
                         Loop Until LNJ < 0
                         LNK = sa.Length
-                        NR = SpcLen & " " & sa.Substring(LNI, LNK - LNI)
-                        Dim TailFont As SizeF = g.MeasureString(NR, f)
-                        If TailFont.Width > 210 Then '如果加一个空格符后太长 
-                            StrD(j) = SpcLen : j = j + 1
+                        NR = LineText & " " & sa.Substring(LNI, LNK - LNI)
+                        Dim TailSize As SizeF = g.MeasureString(NR, f)
+                        If TailSize.Width > 210 Then '如果加一个空格符后太长 
+                            StrD(j) = LineText : j = j + 1
                             StrD(j) = sa.Substring(LNI, LNK - LNI) : j = j + 1
                         Else
                             StrD(j) = NR : j = j + 1
@@ -851,8 +851,8 @@ Public Class DataDraw
                         NRLen = 0 : j = 15
                         LNK = 0
                         For LNI = 0 To sa.Length - 1
-                            Dim TempFont As SizeF = g.MeasureString(sa.Substring(LNI, 1), f)
-                            NRLen = NRLen + TempFont.Width
+                            Dim PieceSize As SizeF = g.MeasureString(sa.Substring(LNI, 1), f)
+                            NRLen = NRLen + PieceSize.Width
                             If NRLen >= 210 Then
                                 StrD(j) = Trim(sa.Substring(LNK, LNI + 1 - LNK))
                                 LNK = LNI + 1 : j = j + 1 : NRLen = 0
@@ -935,8 +935,8 @@ Public Class DataDraw
                     brb = New SolidBrush(Color.DarkBlue)
                     NR = "" : NRLen = 0
                     For n = 0 To StrD(1).Length - 1
-                        Dim TempFont As SizeF = g.MeasureString(StrD(1).Substring(n, 1), f)
-                        NRLen = NRLen + TempFont.Width
+                        Dim PieceSize As SizeF = g.MeasureString(StrD(1).Substring(n, 1), f)
+                        NRLen = NRLen + PieceSize.Width
                         If NRLen >= 135 Then
                             NR = NR & ".." : Exit For
                         Else
@@ -1008,6 +1008,6 @@ Public Class DataDraw
     Public Sub draw(ByVal g As Graphics)
         ' Draws the page held in Bmp2, so the constructor must have rendered it before this is
         ' called.
-        g.DrawImage(Bmp2, chords.X, chords.Y)
+        g.DrawImage(Bmp2, coords.X, coords.Y)
     End Sub
 End Class

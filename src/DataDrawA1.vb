@@ -6,7 +6,7 @@ Public Class DataDrawA1
 	Public number As Integer 'this modela's ID number
 	Private f As New Font("Impact", 12, FontStyle.Regular)
 
-	Private chords As New Point
+	Private coords As New Point
 	''' <summary>
 	''' Dividing by one leaves a single column: the row is loc and the column is always zero. With
 	''' SubWideNO at 33, loc = 3 gives the point (0, 99).
@@ -18,7 +18,7 @@ Public Class DataDrawA1
 		m = m * SubWideNO
 		n = n * WideNO
 
-		chords = New Point(n, m)
+		coords = New Point(n, m)
 		Position = loc
 	End Sub
 
@@ -125,7 +125,7 @@ Public Class DataDrawA1
 	End Function
 
 	Public Sub draw(ByVal g As Graphics)
-		g.DrawImage(Bmp1, chords.X, chords.Y)
+		g.DrawImage(Bmp1, coords.X, coords.Y)
 	End Sub
 
 End Class

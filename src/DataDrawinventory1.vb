@@ -7,7 +7,7 @@ Public Class DataDrawinventory1
 	Public number As Integer 'this modela's ID number
 	Private f As New Font("Impact", 14, FontStyle.Regular)
 
-	Private chords As New Point
+	Private coords As New Point
 	Public Sub setLocation(ByVal loc As Integer)
 		Dim m, n As Object
 
@@ -16,7 +16,7 @@ Public Class DataDrawinventory1
 		m = m * SubWideNO
 		n = n * WideNO
 
-		chords = New Point(n, m)
+		coords = New Point(n, m)
 		Position = loc
 	End Sub
 
@@ -122,7 +122,7 @@ Public Class DataDrawinventory1
 	End Sub
 
 	Public Sub draw(ByVal g As Graphics)
-		g.DrawImage(Bmp2, chords.X, chords.Y)
+		g.DrawImage(Bmp2, coords.X, coords.Y)
 	End Sub
 
 End Class

@@ -80,21 +80,21 @@ Module Module1
 	''' so "A" gives "B". Empty input returns "".
 	''' </summary>
 	Public Function FillerSeqNoAdd(ByVal SeqNoS As String) As String
-		Dim QH0, QH1, QH2 As Object
-		QH1 = 1
+		Dim Pos, Carry, Code As Object
+		Carry = 1
 		Dim i As Integer
 		FillerSeqNoAdd = ""
 		For i = 0 To Len(SeqNoS) - 1
-			QH0 = Len(SeqNoS) - 1 - i
-			QH2 = Asc(SeqNoS.Substring(QH0, 1)) + QH1
+			Pos = Len(SeqNoS) - 1 - i
+			Code = Asc(SeqNoS.Substring(Pos, 1)) + Carry
 
-			If QH2 = 58 Then
-				QH2 = 48
-				QH1 = 1
+			If Code = 58 Then
+				Code = 48
+				Carry = 1
 			Else
-				QH1 = 0
+				Carry = 0
 			End If
-			FillerSeqNoAdd = Chr(QH2) & FillerSeqNoAdd
+			FillerSeqNoAdd = Chr(Code) & FillerSeqNoAdd
 		Next
 	End Function
 
@@ -106,10 +106,10 @@ Module Module1
 	''' <summary>
 	''' Restores the default cursor and also hides it.
 	''' </summary>
-	Public Sub ShowWaitCursor1() '默认光标
+	Public Sub ShowDefaultCursor() '默认光标
 		Cursor.Current = Cursors.Default
 		Cursor.Hide()
-	End Sub 'ShowWaitCursor1 
+	End Sub 'ShowDefaultCursor 
 
 	''' <summary>
 	''' The newest .jpg or .bmp image under RunDataDirJpg by last write time, or "" when there is none.

@@ -17,12 +17,12 @@ Public Class Smartesalecalander
     ''' <summary>
     ''' Marks which text box the history list is filling: 1 is TextBox1, 13 is TextBox13.
     ''' </summary>
-    Dim Tan1 As Int16
+    Dim HistoryBox As Int16
     ''' <summary>
     ''' Row index last selected in ListView1. It starts at 0 and is never reset, so with no
     ''' selection the first row, or the row chosen last time, is taken.
     ''' </summary>
-    Dim Lview1 As Integer
+    Dim HistoryRow As Integer
 
     Public Declare Function GetFocus Lib "coredll.dll" () As IntPtr
     Public Declare Function SendMessage Lib "coredll.dll" (ByVal hWnd As IntPtr, ByVal Message As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
@@ -327,8 +327,8 @@ Public Class Smartesalecalander
     ''' The panel moves to 0,0 and the menu switches to MainMenu2.
     ''' </summary>
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        Tan1 = 1
-        Lview1 = 0
+        HistoryBox = 1
+        HistoryRow = 0
         Panel1.Location = New Point(0, 0)
         Panel1.Visible = True
         Panel7.Visible = False
@@ -368,8 +368,8 @@ Public Class Smartesalecalander
     ''' Same as Button2_Click, but fills TextBox13 from smartSalescalandertext13.txt.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Tan1 = 13
-        Lview1 = 0
+        HistoryBox = 13
+        HistoryRow = 0
         Panel1.Location = New Point(0, 0)
         Panel1.Visible = True
         Panel7.Visible = False
@@ -415,19 +415,19 @@ Public Class Smartesalecalander
         End If
 
         Try
-            Dim ChaDay As Date = m_picker.Value
-            Dim DayStr As Date
+            Dim PickedDay As Date = m_picker.Value
+            Dim ExportDay As Date
 
-            Dim Chr1 As Integer = 0
-            Dim Chrs As String
+            Dim ExporterFound As Integer = 0
+            Dim ExporterPath As String
             If System.IO.File.Exists("\windows\PdaWriteContact.exe") Then
-                Chr1 = 1
+                ExporterFound = 1
             End If
-            Chrs = OpenDataDir + "PdaWriteContact.exe"
-            If System.IO.File.Exists(Chrs) Then
-                Chr1 = 1
+            ExporterPath = OpenDataDir + "PdaWriteContact.exe"
+            If System.IO.File.Exists(ExporterPath) Then
+                ExporterFound = 1
             End If
-            If Chr1 = 0 Then
+            If ExporterFound = 0 Then
                 MsgBox("程序未发现.(PdaWriteContact.exe)", MsgBoxStyle.OKOnly, "提示")
                 Exit Sub
             End If
@@ -532,34 +532,34 @@ Public Class Smartesalecalander
                 sw3.Close()
             End If
 
-            ' Runs exactly once with a day offset of 0, so DayStr equals ChaDay.
+            ' Runs exactly once with a day offset of 0, so ExportDay equals PickedDay.
             For Findex1 = 1 To 1
-                DayStr = DateAdd(DateInterval.Day, Findex1 - 1, ChaDay)
+                ExportDay = DateAdd(DateInterval.Day, Findex1 - 1, PickedDay)
 
-                Dim DayStrHour1 As Integer
-                Dim DayStrMinute1 As Integer
-                Dim DayStrHour2 As Integer
-                Dim DayStrMinute2 As Integer
-                DayStrHour1 = ComboBox1.Text
-                DayStrMinute1 = ComboBox2.Text
-                DayStrHour2 = ComboBox4.Text
-                DayStrMinute2 = ComboBox3.Text
-                Dim mm As Integer
-                Dim nn As Integer
-                Dim ff As Date = DayStr
+                Dim StartHour As Integer
+                Dim StartMinute As Integer
+                Dim EndHour As Integer
+                Dim EndMinute As Integer
+                StartHour = ComboBox1.Text
+                StartMinute = ComboBox2.Text
+                EndHour = ComboBox4.Text
+                EndMinute = ComboBox3.Text
+                Dim StartTime As Integer
+                Dim EndTime As Integer
+                Dim EndDay As Date = ExportDay
                 ' Times are counted in minutes from midnight. An end earlier than the start is
                 ' taken as the next day. For example, 22:30 (1350) to 01:15 (75) becomes 1515,
                 ' giving 165 minutes and an end date one day later. Equal times give 0 minutes on
                 ' the same day.
-                mm = DayStrHour1 * 60 + DayStrMinute1
-                nn = DayStrHour2 * 60 + DayStrMinute2
-                If mm > nn Then
-                    nn = nn + 24 * 60
-                    ff = DateAdd(DateInterval.Day, 1, DayStr)
+                StartTime = StartHour * 60 + StartMinute
+                EndTime = EndHour * 60 + EndMinute
+                If StartTime > EndTime Then
+                    EndTime = EndTime + 24 * 60
+                    EndDay = DateAdd(DateInterval.Day, 1, ExportDay)
 
                 End If
                 Dim EachInfo As String
-                Dim mmin As Integer
+                Dim Duration As Integer
                 ' Argument layout:
                 ' "~place~notes~year~month~day~weekday~startHour~startMinute~minutes~reminder~subject~
                 ' ~endYear~endMonth~endDay~endWeekday~endHour~endMinute~". A "~" inside any text
@@ -568,17 +568,17 @@ Public Class Smartesalecalander
                 EachInfo = "~" & TextBox1.Text & "~"
                 ' Only the notes are trimmed; place and subject are passed exactly as typed.
                 EachInfo = EachInfo & Trim(TextBox15.Text) & "~"
-                EachInfo = EachInfo & DayStr.Year & "~"
-                EachInfo = EachInfo & DayStr.Month & "~"
-                EachInfo = EachInfo & DayStr.Day & "~"
+                EachInfo = EachInfo & ExportDay.Year & "~"
+                EachInfo = EachInfo & ExportDay.Month & "~"
+                EachInfo = EachInfo & ExportDay.Day & "~"
                 Dim WeekDayNo As Integer
                 ' The weekday number depends on the device's first-day-of-week setting.
-                WeekDayNo = Weekday(DayStr, FirstDayOfWeek.System)
+                WeekDayNo = Weekday(ExportDay, FirstDayOfWeek.System)
                 EachInfo = EachInfo & WeekDayNo & "~"
-                EachInfo = EachInfo & DayStrHour1 & "~"
-                EachInfo = EachInfo & DayStrMinute1 & "~"
-                mmin = nn - mm
-                EachInfo = EachInfo & mmin & "~"
+                EachInfo = EachInfo & StartHour & "~"
+                EachInfo = EachInfo & StartMinute & "~"
+                Duration = EndTime - StartTime
+                EachInfo = EachInfo & Duration & "~"
 
                 ' Turns the reminder list position into minutes. With no selection, itm stays
                 ' Nothing and the field is sent empty.
@@ -602,18 +602,18 @@ Public Class Smartesalecalander
                 EachInfo = EachInfo & TextBox13.Text & "~"
                 EachInfo = EachInfo & " " & "~"
 
-                EachInfo = EachInfo & ff.Year & "~"
-                EachInfo = EachInfo & ff.Month & "~"
-                EachInfo = EachInfo & ff.Day & "~"
-                WeekDayNo = Weekday(ff, FirstDayOfWeek.System)
+                EachInfo = EachInfo & EndDay.Year & "~"
+                EachInfo = EachInfo & EndDay.Month & "~"
+                EachInfo = EachInfo & EndDay.Day & "~"
+                WeekDayNo = Weekday(EndDay, FirstDayOfWeek.System)
                 EachInfo = EachInfo & WeekDayNo & "~"
-                EachInfo = EachInfo & DayStrHour2 & "~"
-                EachInfo = EachInfo & DayStrMinute2 & "~"
+                EachInfo = EachInfo & EndHour & "~"
+                EachInfo = EachInfo & EndMinute & "~"
                 If System.IO.File.Exists("\Windows\PdaWriteContact.exe") Then
                     OpenNETCF.Diagnostics.Process.Start("\Windows\PdaWriteContact.exe", EachInfo)
                 Else
-                    Chrs = OpenDataDir + "PdaWriteContact.exe"
-                    OpenNETCF.Diagnostics.Process.Start(Chrs, EachInfo)
+                    ExporterPath = OpenDataDir + "PdaWriteContact.exe"
+                    OpenNETCF.Diagnostics.Process.Start(ExporterPath, EachInfo)
                 End If
             Next
         Catch ex As Exception
@@ -622,23 +622,23 @@ Public Class Smartesalecalander
     End Sub
 
     ''' <summary>
-    ''' Copies the chosen history row into the box picked by Tan1, then brings back the main panel
-    ''' and menu.
+    ''' Copies the chosen history row into the box picked by HistoryBox, then brings back the main
+    ''' panel and menu.
     ''' </summary>
     Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem4.Click
-        If Lview1 >= 0 Then
-            Select Case Tan1
+        If HistoryRow >= 0 Then
+            Select Case HistoryBox
                 Case 1
-                    TextBox1.Text = ListView1.Items(Lview1).SubItems(0).Text
+                    TextBox1.Text = ListView1.Items(HistoryRow).SubItems(0).Text
                 Case 13
-                    TextBox13.Text = ListView1.Items(Lview1).SubItems(0).Text
+                    TextBox13.Text = ListView1.Items(HistoryRow).SubItems(0).Text
             End Select
         End If
         Panel1.Visible = False
         ListView1.Visible = False
         Panel7.Visible = True
         Me.Menu = MainMenu1
-        Select Case Tan1
+        Select Case HistoryBox
             Case 1
                 TextBox1.Focus()
             Case 13
@@ -649,7 +649,7 @@ Public Class Smartesalecalander
     Private Sub ListView1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListView1.SelectedIndexChanged
         If ListView1.SelectedIndices.Count > 0 Then
             ' Uses the focused row rather than SelectedIndices.
-            Lview1 = ListView1.FocusedItem.Index
+            HistoryRow = ListView1.FocusedItem.Index
         End If
     End Sub
 
@@ -663,19 +663,19 @@ Public Class Smartesalecalander
 
     Private Sub ListView1_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListView1.KeyDown
         If e.KeyCode = Keys.Enter Then
-            If Lview1 >= 0 Then
-                Select Case Tan1
+            If HistoryRow >= 0 Then
+                Select Case HistoryBox
                     Case 1
-                        TextBox1.Text = ListView1.Items(Lview1).SubItems(0).Text
+                        TextBox1.Text = ListView1.Items(HistoryRow).SubItems(0).Text
                     Case 13
-                        TextBox13.Text = ListView1.Items(Lview1).SubItems(0).Text
+                        TextBox13.Text = ListView1.Items(HistoryRow).SubItems(0).Text
                 End Select
             End If
             Panel1.Visible = False
             ListView1.Visible = False
             Panel7.Visible = True
             Me.Menu = MainMenu1
-            Select Case Tan1
+            Select Case HistoryBox
                 Case 1
                     TextBox1.Focus()
                 Case 13
@@ -777,15 +777,15 @@ Public Class Smartesalecalander
     ''' Replaces the selection of the box in EClo4 with the clipboard text.
     ''' </summary>
     Public Function Pasttext()
-        Dim arrclip1 As String = Clipboard.GetClipboardText().GetType().ToString()
-        arrclip1 = Clipboard.GetClipboardText()
+        Dim ClipText As String = Clipboard.GetClipboardText().GetType().ToString()
+        ClipText = Clipboard.GetClipboardText()
         Select Case EClo4
             Case 1
-                TextBox1.SelectedText = arrclip1
+                TextBox1.SelectedText = ClipText
             Case 13
-                TextBox13.SelectedText = arrclip1
+                TextBox13.SelectedText = ClipText
             Case 15
-                TextBox15.SelectedText = arrclip1
+                TextBox15.SelectedText = ClipText
         End Select
     End Function
 

@@ -181,9 +181,9 @@ Partial Public Class smartesaleinventory
             ToolBarF()
             Menu = MainMenu1
             Me.Text = CountTitleName
-            ShowWaitCursor1()
+            ShowDefaultCursor()
         Catch ex As Exception
-            ShowWaitCursor1()
+            ShowDefaultCursor()
             MsgBox("无法运行本程序." & ex.ToString, MsgBoxStyle.OKOnly, "提示")
         End Try
     End Sub
@@ -203,7 +203,7 @@ Partial Public Class smartesaleinventory
             FillerSt3 = chFile.ReadToEnd()
             chFile.Close()
             If FillerSt3 Is Nothing Then
-                ShowWaitCursor1()
+                ShowDefaultCursor()
                 MsgBox("无法打开文件.", MsgBoxStyle.OKOnly, "提示")
                 Exit Sub
             End If
@@ -224,7 +224,7 @@ Partial Public Class smartesaleinventory
 
 
         If FillerSt3 = "" Then
-            ShowWaitCursor1()
+            ShowDefaultCursor()
             MsgBox("无法打开文件或者数据是空白.", MsgBoxStyle.OKOnly, "提示")
             Exit Sub
         Else
@@ -241,7 +241,7 @@ Partial Public Class smartesaleinventory
             ' 500000 characters is 5000 records of 100 characters. This only warns; the file is
             ' still opened.
             If DataLong > 500000 Then
-                ShowWaitCursor1()
+                ShowDefaultCursor()
                 MsgBox("超过5000笔数据,请打开新的数据文件.", MsgBoxStyle.OKOnly, "提示")
             End If
             ShowWaitCursor()
@@ -280,7 +280,7 @@ Partial Public Class smartesaleinventory
                 InitDraw3()
             End If
             DisIma(0)
-            ShowWaitCursor1()
+            ShowDefaultCursor()
             ' The display menu replaces the file menu only after a file has loaded; the early
             ' exits above keep MainMenu1.
             Menu = MainMenu3
@@ -296,7 +296,7 @@ Partial Public Class smartesaleinventory
     ''' </summary>
     Sub SumTotals()
         Dim Count1 As Integer
-        Dim Price0 As Double
+        Dim Quantity As Double
         Dim CP0 As Double
         Dim CP1 As Double
         CP0 = 0 : CP1 = 0
@@ -305,14 +305,14 @@ Partial Public Class smartesaleinventory
         ' gives zero totals.
         Do While Count1 < DataLong
             Dim Filler1 As String
-            ' The 10 characters at offset 64 of each record hold an amount scaled by 100;
+            ' The 10 characters at offset 64 of each record hold the quantity scaled by 100;
             ' "0000012345" reads as 123.45 and is summed into CP1.
             Filler1 = FillerSt3.Substring(Count1 + 64, 10)
-            Price0 = CType(Filler1, Long) / 100
+            Quantity = CType(Filler1, Long) / 100
             ' The 10 characters at offset 84 are summed into CP0 the same way.
             Filler1 = FillerSt3.Substring(Count1 + 84, 10)
             CP0 = CP0 + CType(Filler1, Long) / 100 'CST
-            CP1 = CP1 + Price0 'SST
+            CP1 = CP1 + Quantity 'SST
             Count1 = Count1 + 100
         Loop
         DisPlayNo(12) = FormatNumber(CP1, 2, True, True, True)
@@ -335,14 +335,14 @@ Partial Public Class smartesaleinventory
         TextBox10.Text = "1"
         Label19.Text = ""
         If TextBox1.Text = "" Then
-            ShowWaitCursor1()
+            ShowDefaultCursor()
             MsgBox("无法打开文件.", MsgBoxStyle.OKOnly, "提示")
             Exit Sub
         End If
         OpenTextDir1 = RunDataDirXML & "\" & ProductDataName & ".dtb"
         GotNo1 = 0
         If System.IO.File.Exists(OpenTextDir1) = False Then
-            ShowWaitCursor1()
+            ShowDefaultCursor()
             MsgBox("产品文件无法打开.", MsgBoxStyle.OKOnly, "提示")
             Exit Sub
         End If
@@ -359,7 +359,7 @@ Partial Public Class smartesaleinventory
             Tab7 = 1
             Tab71 = 0
             If FillerS33 Is Nothing Then
-                ShowWaitCursor1()
+                ShowDefaultCursor()
                 MsgBox("产品文件无法打开.", MsgBoxStyle.OKOnly, "提示")
                 Exit Sub
             End If
@@ -395,7 +395,7 @@ Partial Public Class smartesaleinventory
             FillerSt3 = chFile.ReadToEnd()
             chFile.Close()
             If FillerSt3 Is Nothing Then
-                ShowWaitCursor1()
+                ShowDefaultCursor()
                 MsgBox("无法打开文件.", MsgBoxStyle.OKOnly, "提示")
                 Exit Sub
             End If
@@ -409,7 +409,7 @@ Partial Public Class smartesaleinventory
                 Me.Text = CountTitleName & "0/0"
             End If
         End If
-        ShowWaitCursor1()
+        ShowDefaultCursor()
         Panel2.Visible = False
         Panel3.Location = New Point(0, 0)
         Panel3.Visible = True
@@ -439,7 +439,7 @@ Partial Public Class smartesaleinventory
         OpenTextDir1 = RunDataDirXML & "\" & ProductDataName & ".dtb"
         GotNo1 = 0
         If System.IO.File.Exists(OpenTextDir1) = False Then
-            ShowWaitCursor1()
+            ShowDefaultCursor()
             MsgBox("产品文件无法打开.", MsgBoxStyle.OKOnly, "提示")
             Exit Sub
         End If
@@ -451,7 +451,7 @@ Partial Public Class smartesaleinventory
             FillerS33 = chFile0.ReadToEnd()
             chFile0.Close()
             If FillerS33 Is Nothing Then
-                ShowWaitCursor1()
+                ShowDefaultCursor()
                 MsgBox("产品文件无法打开.", MsgBoxStyle.OKOnly, "提示")
                 Exit Sub
             End If
@@ -464,18 +464,18 @@ Partial Public Class smartesaleinventory
                 Dim Count1 As Integer = 0
 
                 Do
-                    Dim DotNO9 As String
+                    Dim BarcodeKey As String
                     ' Records whose 20 characters at offset 50 are blank are left out of Ays1.
-                    DotNO9 = Trim(FillerS33.Substring(Count1 + 50, 20))
-                    If DotNO9 = "" Then
+                    BarcodeKey = Trim(FillerS33.Substring(Count1 + 50, 20))
+                    If BarcodeKey = "" Then
 
                     Else
                         ' Each entry is the 20 characters at offset 50 followed by the 24
                         ' characters at offset 2, so after sorting the list is ordered by the
                         ' offset 50 field first.
-                        DotNO9 = FillerS33.Substring(Count1 + 50, 20) & FillerS33.Substring(Count1 + 2, 24)
+                        BarcodeKey = FillerS33.Substring(Count1 + 50, 20) & FillerS33.Substring(Count1 + 2, 24)
 
-                        Ays1.Add(DotNO9)
+                        Ays1.Add(BarcodeKey)
                     End If
                     Count1 = Count1 + 100
                 Loop While Count1 < DataLong33
@@ -511,7 +511,7 @@ Partial Public Class smartesaleinventory
             FillerSt3 = chFile.ReadToEnd()
             chFile.Close()
             If FillerSt3 Is Nothing Then
-                ShowWaitCursor1()
+                ShowDefaultCursor()
                 MsgBox("无法打开文件.", MsgBoxStyle.OKOnly, "提示")
                 Exit Sub
             End If
@@ -525,7 +525,7 @@ Partial Public Class smartesaleinventory
                 Me.Text = CountTitleName & "0/0"
             End If
         End If
-        ShowWaitCursor1()
+        ShowDefaultCursor()
         Panel2.Visible = False
         Panel3.Location = New Point(0, 0)
         Panel3.Visible = True

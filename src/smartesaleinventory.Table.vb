@@ -4,11 +4,11 @@ Partial Public Class smartesaleinventory
     ''' <summary>
     ''' Which box the history list fills: 13 is TextBox13 (table), 17 is TextBox17 (search).
     ''' </summary>
-    Dim Tan1 As Int16
+    Dim HistoryBox As Int16
     ''' <summary>
     ''' Row last selected in ListView2.
     ''' </summary>
-    Dim Lview2 As Integer
+    Dim HistoryRow As Integer
     ''' <summary>
     ''' The table the export panel writes, and the menu its 关闭 returns to.
     ''' </summary>
@@ -55,7 +55,7 @@ Partial Public Class smartesaleinventory
         DataGrid3.DataSource = l_DataView22
         ShowGridTitle()
         DataGrid3.Focus()
-        ShowWaitCursor1()
+        ShowDefaultCursor()
     End Sub
 
     ''' <summary>
@@ -304,8 +304,8 @@ Partial Public Class smartesaleinventory
     ''' Shows Panel8 with one ListView2 row per entry of HistoryFile, for the box Box.
     ''' </summary>
     Sub ShowHistory(ByVal Box As Int16, ByVal HistoryFile As String)
-        Tan1 = Box
-        Lview2 = 0
+        HistoryBox = Box
+        HistoryRow = 0
         Panel8.Location = New Point(0, 0)
         Panel8.Visible = True
         ListView2.Visible = False
@@ -327,11 +327,11 @@ Partial Public Class smartesaleinventory
     ''' </summary>
     Sub CloseHistory(ByVal Take As Boolean)
         Dim Box As TextBox = TextBox13
-        If Tan1 = 17 Then Box = TextBox17
-        If Take And Lview2 < ListView2.Items.Count Then Box.Text = ListView2.Items(Lview2).Text
+        If HistoryBox = 17 Then Box = TextBox17
+        If Take And HistoryRow < ListView2.Items.Count Then Box.Text = ListView2.Items(HistoryRow).Text
         Panel8.Visible = False
         ListView2.Visible = False
-        If Tan1 = 17 Then
+        If HistoryBox = 17 Then
             Me.Menu = MainMenu12
         Else
             Me.Menu = MainMenu2
@@ -341,7 +341,7 @@ Partial Public Class smartesaleinventory
 
     Private Sub ListView2_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView2.SelectedIndexChanged
         If ListView2.SelectedIndices.Count > 0 Then
-            Lview2 = ListView2.SelectedIndices(0)
+            HistoryRow = ListView2.SelectedIndices(0)
         End If
     End Sub
 

@@ -32,7 +32,7 @@ Partial Public Class smartesaleinventory
         l_DataView22 = New DataView(L_DataSet5.Tables(0))
         l_DataView22.AllowNew = False
         Dim I, J As Integer
-        Dim wGrossWeight, wNetWeight As Double
+        Dim QuantitySum, AmountSum As Double
         Dim StN1, StN2, StN4 As String
         Dim TmpRow As DataRow
         Dim m_Table As DataTable
@@ -71,8 +71,8 @@ Partial Public Class smartesaleinventory
 
         m_DataSet4.Tables.Add(m_Table)
 
-        wGrossWeight = 0
-        wNetWeight = 0
+        QuantitySum = 0
+        AmountSum = 0
         Dim jks As String = "                    "
         ' Grouping relies on the view being sorted by 名称, so equal names sit in consecutive rows
         ' and a name change closes a group.
@@ -90,11 +90,11 @@ Partial Public Class smartesaleinventory
                 TmpRow(0) = StN1
                 TmpRow(4) = StN2
                 TmpRow(5) = StN4
-                FillerZ = FormatNumber(wGrossWeight, 2, TriState.True, TriState.True, TriState.True)
-                FillerY = FormatNumber(wNetWeight, 2, TriState.True, TriState.True, TriState.True)
+                FillerZ = FormatNumber(QuantitySum, 2, TriState.True, TriState.True, TriState.True)
+                FillerY = FormatNumber(AmountSum, 2, TriState.True, TriState.True, TriState.True)
                 ' Unit price is amount over quantity, e.g. 250.00 / 10.00 = 25.00. A zero quantity
                 ' divides by zero in Double and does not throw.
-                FillerX = FormatNumber(wNetWeight / wGrossWeight, 2, TriState.True, TriState.True, TriState.True)
+                FillerX = FormatNumber(AmountSum / QuantitySum, 2, TriState.True, TriState.True, TriState.True)
                 ' Left-pads with spaces so the numbers right-align, e.g. "1,234.50" (8 chars) gets
                 ' 2 spaces.
                 J = 10 - FillerZ.Length
@@ -104,16 +104,16 @@ Partial Public Class smartesaleinventory
                 J = 12 - FillerX.Length
                 TmpRow(2) = jks.Substring(0, Math.Max(J, 0)) + FillerX
                 m_DataSet4.Tables(0).Rows.Add(TmpRow)
-                wGrossWeight = 0
-                wNetWeight = 0
+                QuantitySum = 0
+                AmountSum = 0
                 StN1 = DataGrid3.Item(I, 0)
                 StN2 = DataGrid3.Item(I, 1)
                 StN4 = DataGrid3.Item(I, 3)
             End If
             ' Column 6 sums into the amount and column 4 into the quantity. A cell emptied in the
             ' table adds nothing; a non-numeric one makes CDbl throw.
-            If Trim(DataGrid3.Item(I, 6) & "") <> "" Then wNetWeight += CDbl(Trim(DataGrid3.Item(I, 6)))
-            If Trim(DataGrid3.Item(I, 4) & "") <> "" Then wGrossWeight += CDbl(Trim(DataGrid3.Item(I, 4)))
+            If Trim(DataGrid3.Item(I, 6) & "") <> "" Then AmountSum += CDbl(Trim(DataGrid3.Item(I, 6)))
+            If Trim(DataGrid3.Item(I, 4) & "") <> "" Then QuantitySum += CDbl(Trim(DataGrid3.Item(I, 4)))
 
         Next I
         ' Writes the last group, which the loop never closes; an empty view has none.
@@ -122,9 +122,9 @@ Partial Public Class smartesaleinventory
             TmpRow(0) = StN1
             TmpRow(4) = StN2
             TmpRow(5) = StN4
-            FillerZ = FormatNumber(wGrossWeight, 2, TriState.True, TriState.True, TriState.True)
-            FillerY = FormatNumber(wNetWeight, 2, TriState.True, TriState.True, TriState.True)
-            FillerX = FormatNumber(wNetWeight / wGrossWeight, 2, TriState.True, TriState.True, TriState.True)
+            FillerZ = FormatNumber(QuantitySum, 2, TriState.True, TriState.True, TriState.True)
+            FillerY = FormatNumber(AmountSum, 2, TriState.True, TriState.True, TriState.True)
+            FillerX = FormatNumber(AmountSum / QuantitySum, 2, TriState.True, TriState.True, TriState.True)
             J = 10 - FillerZ.Length
             TmpRow(1) = jks.Substring(0, Math.Max(J, 0)) + FillerZ
             J = 13 - FillerY.Length
@@ -180,7 +180,7 @@ Partial Public Class smartesaleinventory
         ' The title shows position 1 of the group count.
         Text = (FillerS3 + (":1/" & m_dataview22.Count))
         DataGrid4.Focus()
-        ShowWaitCursor1()
+        ShowDefaultCursor()
     End Sub
 
     Private Sub MenuItem69_Click(sender As Object, e As EventArgs) Handles MenuItem69.Click

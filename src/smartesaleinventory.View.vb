@@ -95,7 +95,7 @@ Partial Public Class smartesaleinventory
         FillerSt3 = FillerSt3.Substring(0, DataSeqNo) & Rec & FillerSt3.Substring(DataSeqNo + 100)
         ShowWaitCursor()
         CountWriteFile()
-        ShowWaitCursor1()
+        ShowDefaultCursor()
         SumTotals()
         ReturnToView()
     End Sub
@@ -165,7 +165,7 @@ Partial Public Class smartesaleinventory
         ButtomRecord = Fix(DataLong / 100)
         ShowWaitCursor()
         CountWriteFile()
-        ShowWaitCursor1()
+        ShowDefaultCursor()
         SumTotals()
         MoveViewCursor(Countd1 + UpButtom, Countd1)
         If ButtomRecord = 0 Then

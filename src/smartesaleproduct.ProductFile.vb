@@ -96,7 +96,7 @@ Partial Public Class smartesaleproduct
                 FillerSt3 = sr.ReadToEnd()
                 sr.Close()
                 If FillerSt3 Is Nothing Then
-                    Call ShowWaitCursor1()
+                    Call ShowDefaultCursor()
                     MsgBox("无法打开文件.", MsgBoxStyle.OKOnly, "提示")
                     Return
 
@@ -129,7 +129,7 @@ Partial Public Class smartesaleproduct
 
             Me.MenuItem52.Enabled = False
             Me.MenuItem53.Enabled = False
-            Call ShowWaitCursor1()
+            Call ShowDefaultCursor()
 
             ' 1,500,000 characters is 15,000 records of 100.
             If DataLong > 1500000 Then
@@ -185,7 +185,7 @@ Partial Public Class smartesaleproduct
             Me.Label22.Focus()
 
         Catch ex As Exception
-            Call ShowWaitCursor1()
+            Call ShowDefaultCursor()
             MsgBox("无法运行本程序." + ex.ToString, MsgBoxStyle.OKOnly, "提示")
 
         End Try
@@ -407,7 +407,7 @@ Partial Public Class smartesaleproduct
         Dim FSBtmString As String
 
 
-        Dim FSMidString As String
+        Dim FSLastString As String
 
         ' The record is "^{", then FSno, then the 74 characters from MoveString. FSno must be
         ' exactly 24 characters so every record stays 100 characters long and its sort key sits at
@@ -421,11 +421,11 @@ Partial Public Class smartesaleproduct
             ' stored records before the next call, or this cut loses the last record.
             FillerSt3 = FillerSt3.Substring(0, DataLong)
 
-            FSMidString = FillerSt3.Substring(DataLong - 100 + 2, 24)
+            FSLastString = FillerSt3.Substring(DataLong - 100 + 2, 24)
             ' Fast paths: a key not before the last record is appended and a key before the first is
             ' prepended. Otherwise the key lies between the first and last keys and the search
             ' below runs.
-            If FSno >= FSMidString Then
+            If FSno >= FSLastString Then
                 FillerSt3 = FillerSt3 & FSList
                 TMi1 = DataLong / 100
             Else
@@ -518,7 +518,7 @@ Loop1:
             TMi1 = FillerSt3.Length Mod 100
 
             If TMi1 <> 0 Then
-                Call ShowWaitCursor1()
+                Call ShowDefaultCursor()
                 MsgBox(ProductDataName & ".dtb" & " 数据文件错误", MsgBoxStyle.OKOnly, "提示")
                 Application.Exit()
                 GoTo LastUpdateB1
@@ -527,7 +527,7 @@ Loop1:
             TMi1 = 0
             Do While TMi1 < FillerSt3.Length
                 If FillerSt3.Substring(TMi1, 2) <> "^{" Then
-                    Call ShowWaitCursor1()
+                    Call ShowDefaultCursor()
                     MsgBox(ProductDataName & ".dtb" & " 数据文件错误", MsgBoxStyle.OKOnly, "提示")
                     Application.Exit()
                     GoTo LastUpdateB1

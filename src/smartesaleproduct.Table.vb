@@ -13,11 +13,11 @@ Partial Public Class smartesaleproduct
     ''' <summary>
     ''' The box the history list fills: 13 is TextBox13, 17 is TextBox17.
     ''' </summary>
-    Dim Tan1 As Int16
+    Dim HistoryBox As Int16
     ''' <summary>
     ''' Row chosen in ListView2, -1 when none.
     ''' </summary>
-    Dim Lview1 As Integer = -1
+    Dim HistoryRow As Integer = -1
 
     ''' <summary>
     ''' Shows every product in DataGrid3, prices in money form left-padded with spaces so that they
@@ -49,7 +49,7 @@ Partial Public Class smartesaleproduct
         DataGrid3.DataSource = TableView
         FilterTable("")
         DataGrid3.Focus()
-        Call ShowWaitCursor1()
+        Call ShowDefaultCursor()
     End Sub
 
     ''' <summary>
@@ -236,9 +236,9 @@ Partial Public Class smartesaleproduct
     ''' <summary>
     ''' Lists a box's past conditions in Panel8 over the panel it came from.
     ''' </summary>
-    Sub ShowHistory(ByVal Tan As Int16, ByVal HistoryFile As String, ByVal FromPanel As Panel)
-        Tan1 = Tan
-        Lview1 = -1
+    Sub ShowHistory(ByVal Box As Int16, ByVal HistoryFile As String, ByVal FromPanel As Panel)
+        HistoryBox = Box
+        HistoryRow = -1
         FromPanel.Visible = False
         Me.Panel8.Location = New Point(0, 0)
         Me.Panel8.Visible = True
@@ -257,7 +257,7 @@ Partial Public Class smartesaleproduct
 
     Private Sub ListView2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListView2.SelectedIndexChanged
         If ListView2.SelectedIndices.Count > 0 Then
-            Lview1 = ListView2.SelectedIndices(0)
+            HistoryRow = ListView2.SelectedIndices(0)
         End If
     End Sub
 
@@ -265,12 +265,12 @@ Partial Public Class smartesaleproduct
     ''' Puts the chosen condition in its box and returns.
     ''' </summary>
     Private Sub MenuItem122_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem122.Click
-        If Lview1 >= 0 Then
-            Select Case Tan1
+        If HistoryRow >= 0 Then
+            Select Case HistoryBox
                 Case 13
-                    TextBox13.Text = ListView2.Items(Lview1).Text
+                    TextBox13.Text = ListView2.Items(HistoryRow).Text
                 Case 17
-                    TextBox17.Text = ListView2.Items(Lview1).Text
+                    TextBox17.Text = ListView2.Items(HistoryRow).Text
             End Select
         End If
         MenuItem121_Click(sender, e)
@@ -288,7 +288,7 @@ Partial Public Class smartesaleproduct
     Private Sub MenuItem121_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem121.Click
         Me.Panel8.Visible = False
         ListView2.Visible = False
-        Select Case Tan1
+        Select Case HistoryBox
             Case 13
                 Me.Panel7.Visible = True
                 Me.Menu = MainMenu2
