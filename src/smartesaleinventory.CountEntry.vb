@@ -2,7 +2,7 @@ Partial Public Class smartesaleinventory
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Saves one count record (§2): TextBox4 is looked up in the product file, by name in FillerS33
+    ''' Saves one count record: TextBox4 is looked up in the product file, by name in FillerS33
     ''' or by barcode through Ays1 (InCode 44), TextBox10 is the quantity and the price follows the
     ''' price setting. The record is appended to the count file, written with the day's backup.
     ''' </summary>

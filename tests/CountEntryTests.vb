@@ -1,4 +1,4 @@
-''' <summary>The count-entry screen (§4 Count entry): Button3 保存, its settings, the scanner and the RS232 menu.</summary>
+''' <summary>The count-entry screen: Button3 保存, its settings, the scanner and the RS232 menu.</summary>
 Public Class CountEntryTests
 
     Private Shared ReadOnly Products As String = ProductRecord("Apple", "kg", 150, 200, "222", "") & ProductRecord("Pear", "box", 120, 180, "111", "") & vbCrLf

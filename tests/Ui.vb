@@ -78,12 +78,12 @@ Module Ui
         Return Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", relative)
     End Function
 
-    ''' <summary>A 100-character count record as §2 lays it out, with the file's line break after the last.</summary>
+    ''' <summary>A 100-character count record, with the file's line break after the last.</summary>
     Function CountRecord(ByVal name As String, ByVal unit As String, ByVal day As String, ByVal barcode As String, ByVal quantity As Long, ByVal price As Long, ByVal amount As Long) As String
         Return "^{" & name.PadRight(24) & unit.PadRight(4) & day.PadRight(14) & barcode.PadRight(20) & quantity.ToString("D10") & price.ToString("D10") & amount.ToString("D10") & Space(6)
     End Function
 
-    ''' <summary>A 100-character product record as §2 lays it out.</summary>
+    ''' <summary>A 100-character product record.</summary>
     Function ProductRecord(ByVal name As String, ByVal unit As String, ByVal purchase As Long, ByVal sale As Long, ByVal barcode As String, ByVal remark As String) As String
         Return "^{" & name.PadRight(24) & unit.PadRight(4) & purchase.ToString("D10") & sale.ToString("D10") & barcode.PadRight(20) & remark.PadRight(30)
     End Function
