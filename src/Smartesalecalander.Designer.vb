@@ -331,6 +331,7 @@ Partial Class Smartesalecalander
         '
         'DataGrid1
         '
+        Me.DataGrid1.Enabled = False
         Me.DataGrid1.Location = New System.Drawing.Point(464, 96)
         Me.DataGrid1.Size = New System.Drawing.Size(240, 200)
         Me.DataGrid1.Text = "DataGrid1"

@@ -90,6 +90,9 @@ Public Class StartTests
     <Fact>
     Sub CalendarExportWritesTheRecordAndRefusesLongNotes()
         Dim calendar As Form = Open("calendar", "smartSalescalandertext1.txt", "Office" & vbCrLf & "Hall" & vbCrLf & "Depot" & vbCrLf)
+        ' The focus leaving the unbound grid does not end the program.
+        Field(calendar, "DataGrid1").Focus()
+        Field(calendar, "Button2").Focus()
         ' A row chosen in the longer place list is not looked for in the shorter subject list.
         Field(calendar, "Button2").PerformClick()
         Dim places As ListView = Field(calendar, "ListView1")
